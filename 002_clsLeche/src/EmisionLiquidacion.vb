@@ -93,10 +93,10 @@ Public Class EmisionLiquidacion
 
         cb.SetFontAndSize(_FontTimesN, 7)
         cb.SetColorFill(BaseColor.BLACK)
-        Fuente = New Font(Font.FontFamily.HELVETICA, 7, Font.NORMAL)
+        Fuente = New Font(Font.HELVETICA, 7, Font.NORMAL)
 
         tabla = New PdfPTable(5)
-        objDoc.Add(New Paragraph(New String(vbCr, 50), New Font(Font.FontFamily.HELVETICA, 4)))
+        objDoc.Add(New Paragraph(New String(vbCr, 50), New Font(Font.HELVETICA, 4)))
 
 
 
@@ -351,11 +351,11 @@ Public Class EmisionLiquidacion
         cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, dsLiquidacion.Tables(0).Rows(0)("PROD_DIRECCION").ToString, 35, 860, 0)
         cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, dsLiquidacion.Tables(0).Rows(0)("CIUD_DESCRIPCION"), 35, 850, 0)
         cb.EndText()
-        Fuente = New Font(Font.FontFamily.HELVETICA, 10, Font.NORMAL)
+        Fuente = New Font(Font.HELVETICA, 10, Font.NORMAL)
         tabla = New PdfPTable(2)
         ' A run of tiny 4 pt vbCr characters serves as a vertical spacer. Its length sets the gap
         ' between the header text drawn at fixed positions and the first table.
-        objDoc.Add(New Paragraph(New String(vbCr, 15), New Font(Font.FontFamily.HELVETICA, 4)))
+        objDoc.Add(New Paragraph(New String(vbCr, 15), New Font(Font.HELVETICA, 4)))
 
         tabla.LockedWidth = True
         tabla.TotalWidth = 550
@@ -520,7 +520,7 @@ Public Class EmisionLiquidacion
         cb.SetColorFill(BaseColor.BLACK)
 
         tabla = New PdfPTable(4)
-        objDoc.Add(New Paragraph(New String(vbCr, 10), New Font(Font.FontFamily.HELVETICA, 4)))
+        objDoc.Add(New Paragraph(New String(vbCr, 10), New Font(Font.HELVETICA, 4)))
 
         tabla.LockedWidth = True
         tabla.TotalWidth = 550
@@ -564,7 +564,7 @@ Public Class EmisionLiquidacion
 
         cheques = 0
 
-        Fuente9 = New Font(Font.FontFamily.HELVETICA, 10, Font.BOLD)
+        Fuente9 = New Font(Font.HELVETICA, 10, Font.BOLD)
         ' The last document row is set in bold (Fuente9) so that it stands out from the rows above
         ' it.
         For x As Integer = 0 To dsLiquidacion.Tables(1).Rows.Count - 1
@@ -666,7 +666,7 @@ Public Class EmisionLiquidacion
         If dsLiquidacion.Tables(2).Rows.Count > 0 Then
             'OTROS CARGOS
             tabla = New PdfPTable(4)
-            objDoc.Add(New Paragraph(New String(vbCr, 3), New Font(Font.FontFamily.HELVETICA, 4)))
+            objDoc.Add(New Paragraph(New String(vbCr, 3), New Font(Font.HELVETICA, 4)))
 
 
             tabla.LockedWidth = True
@@ -825,7 +825,7 @@ Public Class EmisionLiquidacion
         If dsLiquidacion.Tables(3).Rows.Count > 0 Then
             'OTROS ABONOS
             tabla = New PdfPTable(4)
-            objDoc.Add(New Paragraph(New String(vbCr, 4), New Font(Font.FontFamily.HELVETICA, 4)))
+            objDoc.Add(New Paragraph(New String(vbCr, 4), New Font(Font.HELVETICA, 4)))
 
 
             tabla.LockedWidth = True
@@ -982,7 +982,7 @@ Public Class EmisionLiquidacion
 
         'INICIO DESPRENDE
         tabla = New PdfPTable(1)
-        objDoc.Add(New Paragraph(New String(vbCr, 3), New Font(Font.FontFamily.HELVETICA, 4)))
+        objDoc.Add(New Paragraph(New String(vbCr, 3), New Font(Font.HELVETICA, 4)))
 
 
         tabla.LockedWidth = True

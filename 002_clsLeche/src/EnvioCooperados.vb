@@ -102,13 +102,13 @@ Public Class EnvioCooperados
         cb.SetFontAndSize(bf3, 7)
         cb.SetColorFill(BaseColor.BLACK)
 
-        Dim ft1 As New Font(Font.FontFamily.HELVETICA, 7, Font.NORMAL)
+        Dim ft1 As New Font(Font.HELVETICA, 7, Font.NORMAL)
 
 
         Dim t1 As New PdfPTable(4)
         ' About fifty empty 4-point lines push the flowing tables below the header, which ends
         ' near y=530. Without them the tables would print over the header text.
-        doc.Add(New Paragraph(StrDup(50, Chr(13)), New Font(Font.FontFamily.HELVETICA, 4)))
+        doc.Add(New Paragraph(StrDup(50, Chr(13)), New Font(Font.HELVETICA, 4)))
 
         t1.LockedWidth = True
         t1.TotalWidth = 550
@@ -189,7 +189,7 @@ Public Class EnvioCooperados
 
         Dim t2 As New PdfPTable(2)
         t2.LockedWidth = True
-        t2.HorizontalAlignment = PdfPTable.ALIGN_RIGHT
+        t2.HorizontalAlignment = Element.ALIGN_RIGHT
 
         t2.TotalWidth = 200
         Dim cell2 As PdfPCell

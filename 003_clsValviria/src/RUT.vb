@@ -25,7 +25,7 @@ Public Class RUT
         RutException = ""
     End Sub
 
-    Public Property a() As Long
+    Public Property RUT() As Long
         Get
             Return numero
         End Get
