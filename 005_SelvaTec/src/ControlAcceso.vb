@@ -25,6 +25,84 @@ Public Class ControlAcceso
         AddHandler Me.Load, AddressOf ControlAcceso_Load
     End Sub
 
+    Private Sub ControlAcceso_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim Configuracion As System.Configuration.Configuration
+
+        'Integridad y licencia del sistema
+        Configuracion = System.Configuration.ConfigurationManager.OpenExeConfiguration(Application.ExecutablePath)
+        Select Case _integridad.ValidarIntegridad(Configuracion, My.Application.Info.ProductName)
+            Case "I"
+                'Sistema no inicializado
+                Dim Inicializacion As New InitAPP.InicializacionSistema
+                Inicializacion.Toma_Valores(Application.ExecutablePath)
+                Inicializacion.ShowDialog()
+                DialogResult = System.Windows.Forms.DialogResult.No
+                Exit Sub
+            Case "E"
+                DialogResult = System.Windows.Forms.DialogResult.No
+                Exit Sub
+        End Select
+
+        Cargar_Configuracion()
+        BuscarEmpresas()
+
+        lblVersion.Text = "Version " & My.Application.Info.Version.ToString
+        lblEmpresa.Text = System.Configuration.ConfigurationManager.AppSettings("RazonSocial")
+        lblDireccion.Text = System.Configuration.ConfigurationManager.AppSettings("Direccion")
+        lblRUT.Text = System.Configuration.ConfigurationManager.AppSettings("RUTEmpresa")
+    End Sub
+
+    ''' <summary>
+    ''' Connection, folders and look of the system from the application settings, published in the
+    ''' registry for the modules loaded by the menu.
+    ''' </summary>
+    Public Sub Cargar_Configuracion()
+        Dim Config As System.Collections.Specialized.NameValueCollection = System.Configuration.ConfigurationManager.AppSettings
+
+        'Conexion
+        cnn_Conexion = "Provider=SQLOLEDB.1;User ID=@USR;password=@PWD;Persist Security Info=true;Data Source=@SVR;Initial Catalog=@DATA"
+        str_Servidor = Config("Server")
+        str_User = Config("User")
+        str_Password = Config("Password")
+        str_BD = Config("DataBase")
+        str_Conexion = Replace(Replace(Replace(Replace(cnn_Conexion, "@USR", str_User), "@PWD", str_Password), "@SVR", str_Servidor), "@DATA", str_BD)
+
+        'Directorios
+        grl_DirSist = My.Application.Info.DirectoryPath
+        grl_DirImagenes = IO.Path.Combine(grl_DirSist, "images") & IO.Path.DirectorySeparatorChar
+        grl_DirArchivos = IO.Path.Combine(grl_DirSist, "archivos") & IO.Path.DirectorySeparatorChar
+
+        'Apariencia
+        grl_ColorFondoMDI = Config("ColorFondoMDI")
+        grl_ImagenFondoMDI = Config("ImagenFondoMDI")
+        grl_ColorFondoFRM = Config("ColorFondoFRM")
+        grl_IconoSistema = Config("IconoSistema")
+        grl_ImgFondoBotonera = Config("ImgFondoBotonera")
+        grl_ImgCancelar = Config("ImgCancelar")
+        grl_ImgGrabar = Config("ImgGrabar")
+        grl_ImgEliminar = Config("ImgEliminar")
+        grl_ImgImprimir = Config("ImgImprimir")
+        grl_ImgBuscar = Config("ImgBuscar")
+        grl_FondoLeft = Config("FondoLeft")
+        grl_FondoMenu = Config("FondoMenu")
+        grl_FondoSistemas = Config("FondoSistemas")
+        grl_FondoTitulo = Config("FondoTitulo")
+        grl_FondoToolBar = Config("FondoToolBar")
+        grl_ColorLetraMenu = Config("ColorLetraMenu")
+
+        'Grabar Configuracion para los modulos (rutas completas)
+        _Cripto.Dato_DesEncriptado = str_Conexion
+        SaveSetting("SelvaTec", "GRALES", "Conexion", _Cripto.Dato_Encriptado)
+        SaveSetting("SelvaTec", "GRALES", "ColorFondoMDI", grl_ColorFondoMDI)
+        SaveSetting("SelvaTec", "GRALES", "ImagenFondoMDI", grl_ImagenFondoMDI)
+        SaveSetting("SelvaTec", "GRALES", "ColorFondoFRM", grl_ColorFondoFRM)
+        SaveSetting("SelvaTec", "GRALES", "ColorLetraMenu", grl_ColorLetraMenu)
+        SaveSetting("SelvaTec", "GRALES", "DirSist", grl_DirSist)
+        For Each Clave As String In New String() {"IconoSistema", "ImgFondoBotonera", "ImgCancelar", "ImgGrabar", "ImgEliminar", "ImgImprimir", "ImgBuscar", "FondoLeft", "FondoMenu", "FondoSistemas", "FondoTitulo", "FondoToolBar"}
+            SaveSetting("SelvaTec", "GRALES", Clave, IO.Path.Combine(grl_DirSist, Config(Clave)))
+        Next
+    End Sub
+
     Private Sub ControlAcceso_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         'Controlar Teclas
         If e.KeyCode = Keys.Enter Then

@@ -10,7 +10,7 @@ Module Inicio
 
         If F.ShowDialog = Windows.Forms.DialogResult.OK Then
             F.Close()
-            Application.Run(New MenuPrincipal())
+            Application.Run(MenuPrincipal)
         End If
     End Sub
 

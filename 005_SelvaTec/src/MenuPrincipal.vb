@@ -51,10 +51,10 @@ Public Class MenuPrincipal
     ''' </summary>
     Public Sub Cargar_Informacion()
         'Carga Configuración 
-        Me.Icon = New System.Drawing.Icon(grl_DirSist & "\" & grl_IconoSistema)
-        PanelLeft.BackgroundImage = System.Drawing.Image.FromFile(grl_DirSist & "\" & grl_FondoLeft)
-        ToolStrip.BackgroundImage = System.Drawing.Image.FromFile(grl_DirSist & "\" & grl_FondoToolBar)
-        m_admin.BackgroundImage = System.Drawing.Image.FromFile(grl_DirSist & "\" & grl_FondoMenu)
+        Me.Icon = New System.Drawing.Icon(IO.Path.Combine(grl_DirSist, grl_IconoSistema))
+        PanelLeft.BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(grl_DirSist, grl_FondoLeft))
+        ToolStrip.BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(grl_DirSist, grl_FondoToolBar))
+        m_admin.BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(grl_DirSist, grl_FondoMenu))
         m_admin.ForeColor = System.Drawing.Color.FromName(grl_ColorLetraMenu)
         lblUsuario.Text = grl_NombreUsuario
         Llenar_Combos_EmpresaSucursal()
@@ -190,9 +190,9 @@ Public Class MenuPrincipal
                 menuItem = New ToolStripMenuItem(Row.Item("Descripcion").ToString)
                 menuItem.Name = Row.Item("URL").ToString
                 If Row.Item("URL") = "" Then
-                    menuItem.Image = Image.FromFile(grl_DirSist & "\images\carpeta_16x16-32.gif")
+                    menuItem.Image = Image.FromFile(IO.Path.Combine(grl_DirSist, "images", "carpeta_16x16-32.gif"))
                 Else
-                    menuItem.Image = Image.FromFile(grl_DirSist & "\images\form_16x16-32.gif")
+                    menuItem.Image = Image.FromFile(IO.Path.Combine(grl_DirSist, "images", "form_16x16-32.gif"))
                 End If
                 ' The Tag holds 12 fields split by "|": 0 system, 1 URL (form name), 2 MenuID,
                 ' 3–10 Grabar…Otro03, 11 opmo_Modulo. The click handlers read by these positions,

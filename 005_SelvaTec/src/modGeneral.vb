@@ -137,7 +137,7 @@ Module modGeneral
         If Not Busqueda Then
             ' Image.FromFile throws when the toolbar background file is missing, so grl_DirSist
             ' and grl_ImgFondoBotonera must point to an existing file.
-            FRM.Controls("pnlBotonera").Controls("Botonera").BackgroundImage = Image.FromFile(grl_DirSist & "\" & grl_ImgFondoBotonera)
+            FRM.Controls("pnlBotonera").Controls("Botonera").BackgroundImage = Image.FromFile(IO.Path.Combine(grl_DirSist, grl_ImgFondoBotonera))
             FRM.Controls("pnlBotonera").BackColor = Color.Transparent
         End If
 
@@ -234,7 +234,7 @@ Module modGeneral
 
             End Select
             If BTNImagen <> "" Then
-                BTN.Items(c).Image = Image.FromFile(BTNImagen)
+                BTN.Items(c).Image = Image.FromFile(Replace(BTNImagen, "\", IO.Path.DirectorySeparatorChar))
                 BTN.Items(c).ToolTipText = BTNAyuda
                 BTN.Items(c).Visible = ok
             End If
