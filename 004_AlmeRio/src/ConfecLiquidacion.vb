@@ -9,7 +9,7 @@ Public Class ConfecLiquidacion
 
 #Region " Declaraciones "
 
-    Dim _clsProductores As New Productores
+    Dim _clsProductores As New clsLeche.Productores
     Dim _clsPeriodo As New ControlPeriodo
     Dim _clsLiquidacion As New Liquidacion
     ''' <summary>
