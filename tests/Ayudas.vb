@@ -1,0 +1,55 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>What the tests share: the database made by the setup wizard's own steps, and the
+''' message boxes that a job shows, read and answered from the test.</summary>
+Public Module Ayudas
+    Public Const Servidor As String = "127.0.0.1"
+    Public Const Usuario As String = "gdmaster"
+    Public Const Clave As String = "gdmaster"
+    Public Const BaseDatos As String = "GDMaster"
+
+    Public ReadOnly Property Conexion(Optional ByVal Base As String = BaseDatos) As String
+        Get
+            Return "Provider=SQLOLEDB.1;User ID=" & Usuario & ";password=" & Clave & ";Persist Security Info=true;Data Source=" & Servidor & ";Initial Catalog=" & Base
+        End Get
+    End Property
+
+    ''' <summary>Runs accion; each message box it shows is read and answered with the button
+    ''' named boton (the first button when empty). Returns the texts of the messages.</summary>
+    Public Function Mensajes(ByVal accion As Action, Optional ByVal boton As String = "") As List(Of String)
+        Dim textos As New List(Of String)
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                           textos.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                           For Each b As Button In f.Controls.OfType(Of Button)()
+                                               If boton = "" OrElse b.Text = boton Then b.PerformClick() : Exit For
+                                           Next
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+        Try
+            accion()
+            Application.DoEvents()
+        Finally
+            reloj.Stop()
+            reloj.Dispose()
+        End Try
+        Return textos
+    End Function
+
+    ''' <summary>Runs a SELECT on the test database and returns its first table.</summary>
+    Public Function Consulta(ByVal sql As String) As DataTable
+        Dim cnx As New Conection.Conexion
+        Dim ds As New DataSet
+        cnx.Execute(sql, , Conexion(), ds)
+        Assert.Equal("", cnx.getError)
+        Return ds.Tables(0)
+    End Function
+End Module
