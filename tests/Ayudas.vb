@@ -44,12 +44,17 @@ Public Module Ayudas
         Return textos
     End Function
 
-    ''' <summary>Runs a SELECT on the test database and returns its first table.</summary>
-    Public Function Consulta(ByVal sql As String) As DataTable
-        Dim cnx As New Conection.Conexion
-        Dim ds As New DataSet
-        cnx.Execute(sql, , Conexion(), ds)
-        Assert.Equal("", cnx.getError)
-        Return ds.Tables(0)
+    ''' <summary>Reads the test database: sql with ? markers, filled in order by valores.</summary>
+    Public Function Consulta(ByVal sql As String, ByVal ParamArray valores() As Object) As DataTable
+        Dim cnx As New Conection.Conexion With {.Str_Conexion = Conexion()}
+        Dim conn As OleDb.OleDbConnection = cnx.AbrirConexion()
+        Dim da As New OleDb.OleDbDataAdapter(sql, conn)
+        For Each valor As Object In valores
+            da.SelectCommand.Parameters.AddWithValue("?", valor)
+        Next
+        Dim tabla As New DataTable
+        da.Fill(tabla)
+        cnx.CerrarConexion(conn)
+        Return tabla
     End Function
 End Module
