@@ -44,6 +44,12 @@ Public Module Ayudas
         Return textos
     End Function
 
+    ''' <summary>Clicks a button of a form that is not shown (ControlAcceso's Load holds the
+    ''' licence check, which the tests stay behind).</summary>
+    Public Sub Pulsar(ByVal boton As Control)
+        boton.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(boton, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Reads the test database: sql with ? markers, filled in order by valores.</summary>
     Public Function Consulta(ByVal sql As String, ByVal ParamArray valores() As Object) As DataTable
         Dim cnx As New Conection.Conexion With {.Str_Conexion = Conexion()}
