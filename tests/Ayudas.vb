@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ''' <summary>What the tests share: the database made by the setup wizard's own steps, and the
 ''' message boxes that a job shows, read and answered from the test.</summary>
 Public Module Ayudas
-    Public Const Servidor As String = "127.0.0.1"
+    Public ReadOnly Servidor As String = "127.0.0.1" & If(Environment.GetEnvironmentVariable("MARIADB_PORT") <> "", "," & Environment.GetEnvironmentVariable("MARIADB_PORT"), "")
     Public Const Usuario As String = "gdmaster"
     Public Const Clave As String = "gdmaster"
     Public Const BaseDatos As String = "GDMaster"

@@ -7,6 +7,8 @@ dotnet build GDMaster.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 started=""
 if [ -f stubs/mariadb.sh ]; then bash stubs/mariadb.sh start || exit 1; started=1; fi
 export MONO_IOMAP=all
+# The tests' configuration points at the server the script started (MARIADB_PORT when set).
+sed -i "s|key=\"Server\" value=\"[^\"]*\"|key=\"Server\" value=\"127.0.0.1${MARIADB_PORT:+,$MARIADB_PORT}\"|" bin/Tests.dll.config
 out=$(mktemp)
 xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests/Tests.vbproj --no-build -nologo "$@" 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
