@@ -50,6 +50,48 @@ Public Module Ayudas
         boton.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(boton, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The main menu after ADMIN's login through ControlAcceso, as the program opens it.</summary>
+    Public Function MenuIngresado() As SelvaTec.MenuPrincipal
+        Dim Menu As SelvaTec.MenuPrincipal = SelvaTec.My.MyProject.Forms.MenuPrincipal
+        If Not Menu.Visible Then
+            Dim Acceso As New SelvaTec.ControlAcceso
+            Acceso.txtUsuario.Text = "ADMIN"
+            Acceso.txtPassword.Text = "admin"
+            Assert.Empty(Mensajes(Sub() Pulsar(Acceso.cmdAceptar)))
+            Menu = SelvaTec.My.MyProject.Forms.MenuPrincipal
+        End If
+        Return Menu
+    End Function
+
+    ''' <summary>The menu options (items with a form) of the system shown at index Sistema.</summary>
+    Public Function Opciones(ByVal Menu As SelvaTec.MenuPrincipal, ByVal Sistema As Integer) As List(Of ToolStripMenuItem)
+        Menu.cboSistemas.SelectedIndex = Sistema
+        Dim Lista As New List(Of ToolStripMenuItem)
+        Dim Pendientes As New Queue(Of ToolStripMenuItem)(Menu.m_admin.Items.OfType(Of ToolStripMenuItem)())
+        While Pendientes.Count > 0
+            Dim Item As ToolStripMenuItem = Pendientes.Dequeue()
+            If Item.Name <> "" Then Lista.Add(Item)
+            For Each Hijo As ToolStripMenuItem In Item.DropDownItems.OfType(Of ToolStripMenuItem)()
+                Pendientes.Enqueue(Hijo)
+            Next
+        End While
+        Return Lista
+    End Function
+
+    ''' <summary>Opens a form the way the user does: its menu option, in the system that holds it.</summary>
+    Public Function Abrir(ByVal Formulario As String) As Form
+        Dim Menu As SelvaTec.MenuPrincipal = MenuIngresado()
+        For Sistema As Integer = 0 To Menu.cboSistemas.Items.Count - 1
+            For Each Item As ToolStripMenuItem In Opciones(Menu, Sistema)
+                If Item.Name = Formulario Then
+                    Assert.Empty(Mensajes(Sub() Item.PerformClick()))
+                    Return Menu.ActiveMdiChild
+                End If
+            Next
+        Next
+        Throw New ArgumentException(Formulario)
+    End Function
+
     ''' <summary>Reads the test database: sql with ? markers, filled in order by valores.</summary>
     Public Function Consulta(ByVal sql As String, ByVal ParamArray valores() As Object) As DataTable
         Dim cnx As New Conection.Conexion With {.Str_Conexion = Conexion()}
