@@ -22,6 +22,16 @@ Public Class RUTTests
         Assert.Equal("5", r.DV_Rut)
         r.Rut_Sin_Formato = "10000013k"
         Assert.Equal("10000013-K", r.Rut_Con_Guion)
+        'The dots of Rut_Con_Formato are the current culture's group separator: Chilean settings
+        '(Mono runs in the invariant culture, with commas, when LANG names none).
+        Dim Cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-CL")
+        Try
+            r.Rut_Sin_Formato = "123456785"
+            Assert.Equal("12.345.678-5", r.Rut_Con_Formato)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Cultura
+        End Try
     End Sub
 
     <Fact>
