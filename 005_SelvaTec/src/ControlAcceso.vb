@@ -36,6 +36,7 @@ Public Class ControlAcceso
                 Dim Inicializacion As New InitAPP.InicializacionSistema
                 Inicializacion.Toma_Valores(Application.ExecutablePath)
                 Inicializacion.ShowDialog()
+                Inicializacion.Dispose()
                 DialogResult = System.Windows.Forms.DialogResult.No
                 Exit Sub
             Case "E"
