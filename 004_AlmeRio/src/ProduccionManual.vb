@@ -179,7 +179,7 @@ Public Class ProduccionManual
             If Not IsNumeric(dgvManualIngreso.Rows(e.RowIndex).Cells("Neto").Value) Then dgvManualIngreso.Rows(e.RowIndex).Cells("Neto").Value = 0
             If Not IsNumeric(dgvManualIngreso.Rows(e.RowIndex).Cells("IVA").Value) Then dgvManualIngreso.Rows(e.RowIndex).Cells("IVA").Value = 0
 
-            If dgvManualIngreso.Rows(e.RowIndex).Cells("Neto").Value <> "" And dgvManualIngreso.Rows(e.RowIndex).Cells("IVA").Value <> "" Then
+            If dgvManualIngreso.Rows(e.RowIndex).Cells("Neto").Value.ToString <> "" And dgvManualIngreso.Rows(e.RowIndex).Cells("IVA").Value.ToString <> "" Then
                 dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value = Math.Round(Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("IVA").Value) + Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Neto").Value), 2)
             End If
         End If
@@ -189,7 +189,7 @@ Public Class ProduccionManual
         If dgvManualIngreso.Columns(e.ColumnIndex).Name = "Total" Or dgvManualIngreso.Columns(e.ColumnIndex).Name = "Anticipo" Then
             If Not IsNumeric(dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value) Then dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value = 0
             If Not IsNumeric(dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value) Then dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value = 0
-            If dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value <> "" And dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value <> "" Then
+            If dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value.ToString <> "" And dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value.ToString <> "" Then
                 dgvManualIngreso.Rows(e.RowIndex).Cells("APagar").Value = Math.Round(Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value) + Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value), 2)
             End If
 
