@@ -122,6 +122,8 @@ Public Class Productores
             ' A new DTO keeps values from an earlier lookup out of this one.
             _clsProductores.DTO = New clsLeche.dtoProductores
             _clsProductores.DTO.PROD_CODIGO = txtCodigo.Text
+            dgvBancarios.DataSource = Nothing ' unbound while Buscar clears and refills the tables: a bound grid under Mono shows no rows after that
+            dgvProductores.DataSource = Nothing
             _clsProductores.Buscar()
             ' When the code is not found, the fields keep what limpiar left and IDProductores
             ' stays 0. Grabar is still enabled below, and it sends 0 as PROD_ID in the child rows.
