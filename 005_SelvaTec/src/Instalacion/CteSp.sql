@@ -38,8 +38,9 @@ GO
 CREATE PROCEDURE admi_Buscar_Ciudades(IN IdPais VARCHAR(2), IN IdCiudad INT, IN Orden CHAR(1), IN Forma CHAR(1), IN Buscar VARCHAR(100))
 BEGIN
   SET IdPais = IFNULL(IdPais, ''), IdCiudad = IFNULL(IdCiudad, 0), Orden = IFNULL(Orden, 'A'), Buscar = IFNULL(Buscar, '');
+  -- CIUD_ID as DECIMAL: AlmeRio's Productores selects it with a Decimal, and Mono's combo matches values with Equals.
   SELECT c.PAIS_ID_PAIS, c.CIUD_ID_CIUDAD, c.CIUD_DESCRIPCION, IFNULL(p.PAIS_DESCRIPCION, '') PAIS_DESCRIPCION,
-    CONCAT(c.PAIS_ID_PAIS, LPAD(c.CIUD_ID_CIUDAD, 3, '0')) PAIS_PAICIU, c.CIUD_ID
+    CONCAT(c.PAIS_ID_PAIS, LPAD(c.CIUD_ID_CIUDAD, 3, '0')) PAIS_PAICIU, CAST(c.CIUD_ID AS DECIMAL(10,0)) CIUD_ID
   FROM CIUDAD c LEFT JOIN PAIS p ON p.PAIS_ID_PAIS = c.PAIS_ID_PAIS
   WHERE (IdPais = '' OR c.PAIS_ID_PAIS = IdPais) AND (IdCiudad = 0 OR c.CIUD_ID_CIUDAD = IdCiudad)
     AND (Buscar = '' OR c.CIUD_DESCRIPCION LIKE CONCAT('%', Buscar, '%'))
@@ -144,10 +145,11 @@ GO
 CREATE PROCEDURE admi_Buscar_Comunas(IN IdRegion INT, IN IdProvincia INT, IN IdComuna INT, IN Buscar VARCHAR(100), IN Orden CHAR(1), IN Forma CHAR(1))
 BEGIN
   SET IdRegion = IFNULL(IdRegion, 0), IdProvincia = IFNULL(IdProvincia, 0), IdComuna = IFNULL(IdComuna, 0), Orden = IFNULL(Orden, 'A'), Buscar = IFNULL(Buscar, '');
+  -- COMU_ID as DECIMAL, like CIUD_ID in admi_Buscar_Ciudades.
   SELECT m.REGI_ID_REGION regi_id_region, IFNULL(r.REGI_DESCRIPCION, '') regi_descripcion, m.PROV_ID_PROVINCIA prov_id_provincia,
     IFNULL(v.PROV_DESCRIPCION, '') prov_descripcion, m.COMU_ID_COMUNA comu_id_comuna, m.COMU_DESCRIPCION comu_descripcion,
     m.COMU_CONARA_SII comu_conara_sii, m.COMU_TESORERIA comu_tesoreria,
-    CONCAT(LPAD(m.REGI_ID_REGION, 2, '0'), LPAD(m.PROV_ID_PROVINCIA, 2, '0'), LPAD(m.COMU_ID_COMUNA, 2, '0')) comu_regprocom, m.COMU_ID
+    CONCAT(LPAD(m.REGI_ID_REGION, 2, '0'), LPAD(m.PROV_ID_PROVINCIA, 2, '0'), LPAD(m.COMU_ID_COMUNA, 2, '0')) comu_regprocom, CAST(m.COMU_ID AS DECIMAL(10,0)) COMU_ID
   FROM COMUNA m LEFT JOIN REGION r ON r.REGI_ID_REGION = m.REGI_ID_REGION
     LEFT JOIN PROVINCIA v ON v.REGI_ID_REGION = m.REGI_ID_REGION AND v.PROV_ID_PROVINCIA = m.PROV_ID_PROVINCIA
   WHERE (IdRegion = 0 OR m.REGI_ID_REGION = IdRegion) AND (IdProvincia = 0 OR m.PROV_ID_PROVINCIA = IdProvincia)
