@@ -142,6 +142,7 @@ Public Class Productores
                 txtMail4.Text = _clsProductores.DTO.PROD_CORREO4
                 chkLiq.Checked = Convert.ToBoolean(_clsProductores.DTO.PROD_IND_LIQUIDACION)
                 chkEntregaDirecta.Checked = Convert.ToBoolean(_clsProductores.DTO.PROD_ENTREGA_DIRECTA)
+                chkAComision.Checked = Convert.ToBoolean(_clsProductores.DTO.PROD_APL_COMISION)
                 txtFechaMod.Text = _clsProductores.DTO.PROD_FECHA_ULTMOD
 
                 ' Tables(1) holds the linked plants, Tables(2) the related entries and Tables(3)
