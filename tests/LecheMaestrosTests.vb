@@ -169,6 +169,7 @@ Public Class LecheMaestrosTests
             Forma.cboCiudad.SelectedIndex = Forma.cboCiudad.FindStringExact("Concepción")
             Forma.cboComuna.SelectedIndex = Forma.cboComuna.FindStringExact("Viña del Mar")
             Forma.chkLiboxPlantas.SetItemChecked(2, True)
+            Forma.chkAComision.Checked = False
             ' What the grids hold once the user has typed a row (Mono's own grid editing: see the report).
             Forma.dgvBancarios.Rows.Add("987654", 2, 3)
             Forma.dgvProductores.Rows.Add()
@@ -177,7 +178,7 @@ Public Class LecheMaestrosTests
             Assert.Empty(Editar(Forma.dgvProductores, 1, "RUT_RELACIONADO", "15222333-1"))
             Assert.Equal("Pedro Munoz Barrientos", Forma.dgvProductores.Rows(1).Cells("PROD_RAZON_SOCIAL").Value)
             Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-            Assert.Equal("11111111|1|Productor de Prueba|2|3|ADMIN", Valor("SELECT CONCAT_WS('|', PROD_RUT, PROD_DV, PROD_RAZON_SOCIAL, PROD_COMUNA, PROD_CIUDAD, USER_CUENTA_INGRESO) FROM PRODUCTORES WHERE PROD_CODIGO = 110097"))
+            Assert.Equal("11111111|1|Productor de Prueba|2|3|0|ADMIN", Valor("SELECT CONCAT_WS('|', PROD_RUT, PROD_DV, PROD_RAZON_SOCIAL, PROD_COMUNA, PROD_CIUDAD, PROD_APL_COMISION, USER_CUENTA_INGRESO) FROM PRODUCTORES WHERE PROD_CODIGO = 110097"))
             Assert.Equal("103", Plantas(110097))
             Assert.Equal("987654/2/3", Cuentas(110097))
             Assert.Equal("110004,120002", Relacionados(110097))
@@ -194,6 +195,7 @@ Public Class LecheMaestrosTests
             Assert.Equal("Concepción", Forma.cboCiudad.Text)
             Assert.Equal("Viña del Mar", Forma.cboComuna.Text)
             Assert.True(Forma.chkLiboxPlantas.GetItemChecked(2))
+            Assert.False(Forma.chkAComision.Checked)
             Assert.Equal("987654", Forma.dgvBancarios.Rows(0).Cells("CTBA_NRO_CUENTA").Value)
             Assert.Equal(3, Forma.dgvProductores.Rows.Count)
 
@@ -201,7 +203,7 @@ Public Class LecheMaestrosTests
             Forma.chkLiboxPlantas.SetItemChecked(0, True)
             Assert.Empty(ConDialogo(Sub() Forma.cmdBuscarClteRem.PerformClick(), Sub(d) Elegir(d, "120001")))
             Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-            Assert.Equal("Productor de Prueba Dos", Valor("SELECT PROD_RAZON_SOCIAL FROM PRODUCTORES WHERE PROD_CODIGO = 110097"))
+            Assert.Equal("Productor de Prueba Dos|0", Valor("SELECT CONCAT_WS('|', PROD_RAZON_SOCIAL, PROD_APL_COMISION) FROM PRODUCTORES WHERE PROD_CODIGO = 110097"))
             Assert.Equal("101,103", Plantas(110097))
             Assert.Equal("987654/2/3", Cuentas(110097))
             Assert.Equal("110004,120001,120002", Relacionados(110097))
