@@ -16,6 +16,12 @@ BEGIN
   RETURN STR_TO_DATE(CONCAT(y, '-', b, '-', a), '%Y-%m-%d');
 END
 GO
+-- A DateTime as .NET writes it in the client's culture (ToString, CStr): month first when joined by '/'
+-- (invariant culture MM/dd/yyyy, en-US M/d/yyyy), otherwise as admi_Fecha reads it (es-CL dd-MM-yyyy).
+CREATE FUNCTION admi_FechaCultura(p_Texto VARCHAR(40)) RETURNS DATETIME DETERMINISTIC
+RETURN IF(TRIM(IFNULL(p_Texto, '')) REGEXP '^(0[1-9]|1[0-2]|[1-9])/[0-9]{1,2}/[0-9]{4}( |$)',
+  STR_TO_DATE(SUBSTRING_INDEX(TRIM(p_Texto), ' ', 1), '%m/%d/%Y'), admi_Fecha(p_Texto))
+GO
 CREATE FUNCTION admi_XmlValor(p_Xml LONGTEXT, p_Ruta VARCHAR(255)) RETURNS TEXT DETERMINISTIC
 RETURN REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(ExtractValue(p_Xml, p_Ruta), '&lt;', '<'), '&gt;', '>'), '&quot;', '"'), '&apos;', ''''), '&amp;', '&')
 GO

@@ -283,8 +283,8 @@ BEGIN
       SIEM_FECHA_ULTIMA_VERSION, SIEM_FECHA_ULTIMA_ACTUALIZACION, SIEM_SERVIDOR_PRODUCCION, SIEM_DATA_PRODUCCION, SIEM_DATA_PRODUCCION_USR,
       SIEM_DATA_PRODUCCION_PWD, SIEM_SERVIDOR_DESARROLLO, SIEM_DATA_DESARROLLO, SIEM_DATA_DESARROLLO_USR, SIEM_DATA_DESARROLLO_PWD)
     VALUES (v_Id, admi_XmlValor(xml, CONCAT(x, 'Id_Sistema')), IF(admi_XmlValor(xml, CONCAT(x, 'Standard')) = 'S', 'S', 'N'),
-      admi_XmlValor(xml, CONCAT(x, 'Descripcion')), admi_XmlValor(xml, CONCAT(x, 'Version')), admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'F_Creacion'))),
-      admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'FUVersion'))), admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'FUActualizacion'))),
+      admi_XmlValor(xml, CONCAT(x, 'Descripcion')), admi_XmlValor(xml, CONCAT(x, 'Version')), admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'F_Creacion'))),
+      admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'FUVersion'))), admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'FUActualizacion'))),
       admi_XmlValor(xml, CONCAT(x, 'SVR_Produccion')), admi_XmlValor(xml, CONCAT(x, 'BD_Produccion')), admi_XmlValor(xml, CONCAT(x, 'USR_Produccion')),
       admi_XmlValor(xml, CONCAT(x, 'PWD_Produccion')), admi_XmlValor(xml, CONCAT(x, 'SVR_Prueba')), admi_XmlValor(xml, CONCAT(x, 'BD_Prueba')),
       admi_XmlValor(xml, CONCAT(x, 'USR_Prueba')), admi_XmlValor(xml, CONCAT(x, 'PWD_Prueba')))
@@ -415,9 +415,9 @@ BEGIN
   END IF;
   INSERT INTO SISTEMA (SIST_ID_SISTEMA, SIST_DESCRIPCION, SIST_FECHA_CREACION, SIST_VERSION, SIST_FECHA_ULTIMA_VERSION, SIST_FECHA_ULTIMA_ACTUALIZACION,
     SIST_SERVIDOR_DESARROLLO, SIST_SERVIDOR_PRODUCCION, SIST_URL_IMAGEN)
-  VALUES (ID_Sistema, admi_XmlValor(xml, CONCAT(x, 'descripcion')), IFNULL(admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'fechacreacion'))), NOW()),
-    admi_XmlValor(xml, CONCAT(x, 'Version')), admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'fechaultimaversion'))),
-    admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'fechaultimaactualizacion'))), admi_XmlValor(xml, CONCAT(x, 'servidorprueba')),
+  VALUES (ID_Sistema, admi_XmlValor(xml, CONCAT(x, 'descripcion')), IFNULL(admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'fechacreacion'))), NOW()),
+    admi_XmlValor(xml, CONCAT(x, 'Version')), admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'fechaultimaversion'))),
+    admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'fechaultimaactualizacion'))), admi_XmlValor(xml, CONCAT(x, 'servidorprueba')),
     admi_XmlValor(xml, CONCAT(x, 'servidorproduccion')), admi_XmlValor(xml, CONCAT(x, 'Imagen')))
   ON DUPLICATE KEY UPDATE SIST_DESCRIPCION = VALUES(SIST_DESCRIPCION), SIST_FECHA_CREACION = VALUES(SIST_FECHA_CREACION),
     SIST_VERSION = VALUES(SIST_VERSION), SIST_FECHA_ULTIMA_VERSION = VALUES(SIST_FECHA_ULTIMA_VERSION),
@@ -429,7 +429,7 @@ BEGIN
     INSERT INTO OPCION_MODULO (SIST_ID_SISTEMA, OPMO_ID_OPCION, OPMO_DESCRIPCION, OPMO_MODULO, OPMO_PROGRAMA, OPMO_OBSERVACION, OPMO_FECHA_ACTUALIZACION)
     VALUES (ID_Sistema, admi_XmlValor(xml, CONCAT(x, 'id_Opcion')), admi_XmlValor(xml, CONCAT(x, 'descripcion')), admi_XmlValor(xml, CONCAT(x, 'Modulo')),
       admi_XmlValor(xml, CONCAT(x, 'Programa')), admi_XmlValor(xml, CONCAT(x, 'Observacion')),
-      IFNULL(admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'Fecha_Actualizacion'))), NOW()))
+      IFNULL(admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'Fecha_Actualizacion'))), NOW()))
     ON DUPLICATE KEY UPDATE OPMO_DESCRIPCION = VALUES(OPMO_DESCRIPCION), OPMO_MODULO = VALUES(OPMO_MODULO), OPMO_PROGRAMA = VALUES(OPMO_PROGRAMA),
       OPMO_OBSERVACION = VALUES(OPMO_OBSERVACION), OPMO_FECHA_ACTUALIZACION = VALUES(OPMO_FECHA_ACTUALIZACION);
     SET v_Lista = CONCAT(v_Lista, ',', admi_XmlValor(xml, CONCAT(x, 'id_Opcion'))), i = i + 1;
@@ -716,7 +716,7 @@ BEGIN
     USER_VIGENCIA_DESDE, USER_VIGENCIA_HASTA, PERF_ID_PERFIL, EMPR_ID_EMPRESA, SUCU_ID_SUCURSAL)
   VALUES (v_Cuenta, admi_XmlValor(xml, CONCAT(x, 'Nombre')), admi_XmlValor(xml, CONCAT(x, 'ApePat')), admi_XmlValor(xml, CONCAT(x, 'ApeMat')), v_Pwd,
     admi_XmlValor(xml, CONCAT(x, 'RUT')) + 0, admi_XmlValor(xml, CONCAT(x, 'DV')), IF(admi_XmlValor(xml, CONCAT(x, 'Vigencia')) = 'V', 'V', 'N'),
-    admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'VigDesde'))), admi_Fecha(admi_XmlValor(xml, CONCAT(x, 'VigHasta'))),
+    admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'VigDesde'))), admi_FechaCultura(admi_XmlValor(xml, CONCAT(x, 'VigHasta'))),
     admi_XmlValor(xml, CONCAT(x, 'ID_Perfil')) + 0, admi_XmlValor(xml, CONCAT(x, 'ID_Empresa')), admi_XmlValor(xml, CONCAT(x, 'ID_Sucursal')) + 0)
   ON DUPLICATE KEY UPDATE USER_NOMBRE = VALUES(USER_NOMBRE), USER_APELLIDO_PATERNO = VALUES(USER_APELLIDO_PATERNO),
     USER_APELLIDO_MATERNO = VALUES(USER_APELLIDO_MATERNO), USER_PASSWORD = IF(v_Pwd = '', USER_PASSWORD, v_Pwd), USER_RUT = VALUES(USER_RUT),
