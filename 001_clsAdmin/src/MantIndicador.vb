@@ -128,7 +128,7 @@ Public Class MantIndicador
             Str_Con.Str_Conexion = _strConexion
             _Conn = Str_Con.AbrirConexion
 
-            Dim da As OleDbDataAdapter = New OleDbDataAdapter("admi_Buscar_Perfiles", _Conn)
+            Dim da As OleDbDataAdapter = New OleDbDataAdapter("admi_Buscar_Indicadores", _Conn)
             da.SelectCommand.CommandType = CommandType.StoredProcedure
             da.SelectCommand.Parameters.Add("@fecha", OleDbType.VarChar).Value = _Fecha
             da.Fill(dsManIndicador)
@@ -217,7 +217,7 @@ Public Class MantIndicador
                             .ExecuteNonQuery()
                         End With
 
-                        If ComandosSQL.Parameters("@STR_ERROR").Value = "OK" Then
+                        If ComandosSQL.Parameters("@STR_ERROR").Value <> "OK" Then
                             _Error = ComandosSQL.Parameters("@STR_ERROR").Value
                         End If
 
@@ -245,9 +245,9 @@ Public Class MantIndicador
     End Sub
     Public Sub Eliminar()
 
-        If _Fecha = 0 Then
+        If _Fecha = "" Then
 
-            _Error = "Debe ingresar código del Perfil (campo numerico de dos digitos enteros)."
+            _Error = "Debe ingresar Fecha"
             Exit Sub
 
         End If
@@ -265,9 +265,9 @@ Public Class MantIndicador
 
                 With ComandosSQL
                     .CommandType = CommandType.StoredProcedure
-                    .CommandText = "admi_Elimina_Perfil"
+                    .CommandText = "admi_Elimina_Indicador"
 
-                    .Parameters.Add("@CODIGO", OleDbType.Integer, 4).Value = _Fecha
+                    .Parameters.Add("@fecha", OleDbType.VarChar, 10).Value = _Fecha
                     .Parameters.Add("@STR_ERROR", OleDbType.VarChar, 255).Direction = ParameterDirection.Output
                     .ExecuteNonQuery()
                 End With

@@ -768,6 +768,17 @@ BEGIN
   END IF;
 END
 GO
+CREATE PROCEDURE admi_Elimina_Indicador(IN fecha VARCHAR(10), OUT STR_ERROR VARCHAR(255))
+BEGIN
+  DECLARE d DATE DEFAULT DATE(admi_Fecha(fecha));
+  IF NOT EXISTS (SELECT 1 FROM INDICADOR i WHERE i.INDI_FECHA = d) THEN
+    SET STR_ERROR = 'No existen indicadores para esa Fecha.';
+  ELSE
+    DELETE FROM INDICADOR WHERE INDI_FECHA = d;
+    SET STR_ERROR = 'OK';
+  END IF;
+END
+GO
 -- ===== AlmeRio =====
 -- Milk collection (AlmeRio / clsLeche). Named arguments of the calls are matched by parameter name,
 -- so the names are the callers'; a call that leaves a parameter out passes NULL. The DTO procedures
