@@ -107,7 +107,7 @@ Public Class MantPerfil
 
         _clsPerfil.Grabar()
 
-        If _clsPerfil.msgError = "OK" Then
+        If _clsPerfil.msgError = "" Then
             Call Limpiar_Campos()
         Else
             MsgBox(_clsPerfil.msgError)
