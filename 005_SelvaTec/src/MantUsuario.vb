@@ -149,7 +149,7 @@ Public Class MantUsuario
             Cancelar.Enabled = True
             Grabar.Enabled = True
             txtCodigo.Enabled = False
-            If _clsEmpresa.Existe Then
+            If _clsUsuario.Existe Then
                 Eliminar.Enabled = True
             Else
                 Eliminar.Enabled = False
