@@ -64,7 +64,8 @@ Public Class BEmpresas
             ' Cell 0 is the company ID column.
             strRetorno = Me.grdBuscar.CurrentRow.Cells(0).Value
             SaveSetting("SelvaTec", "GRALES", "regRetorno", strRetorno)
-            Me.Close()
+            ' Closed once the click is over: Mono's grid still reads its window after this event.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         Else
 
         End If

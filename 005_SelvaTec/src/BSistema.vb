@@ -63,7 +63,8 @@ Public Class BSistema
             ' Cells(0) is the Código column, bound to SIST_ID_SISTEMA.
             strRetorno = grdBuscar.CurrentRow.Cells(0).Value
             SaveSetting("SelvaTec", "GRALES", "regRetorno", strRetorno)
-            Me.Close()
+            ' Closed once the click is over: Mono's grid still reads its window after this event.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
 
         Else
         End If
