@@ -729,6 +729,10 @@ BEGIN
     VALUES (v_Cuenta, admi_XmlValor(xml, CONCAT('/ENVIOSQL/EMPRESA[', i, ']/@ID_Empresa')), admi_XmlValor(xml, CONCAT('/ENVIOSQL/EMPRESA[', i, ']/@ID_Sucursal')) + 0);
     SET i = i + 1;
   END WHILE;
+  -- The user's own company and branch are always among those it may enter: the main menu starts there.
+  INSERT IGNORE INTO USUARIO_EMPRESA (USER_CUENTA, EMPR_ID_EMPRESA, SUCU_ID_SUCURSAL)
+  SELECT u.USER_CUENTA, u.EMPR_ID_EMPRESA, u.SUCU_ID_SUCURSAL FROM USUARIO u
+  WHERE u.USER_CUENTA = v_Cuenta AND IFNULL(u.EMPR_ID_EMPRESA, '') <> '' AND u.SUCU_ID_SUCURSAL > 0;
 END
 GO
 CREATE PROCEDURE admi_Cambio_Password(IN Cuenta VARCHAR(15), IN Password VARCHAR(40))
