@@ -11,9 +11,10 @@ BEGIN
   SET a = SUBSTRING_INDEX(d, '/', 1), b = SUBSTRING_INDEX(SUBSTRING_INDEX(d, '/', 2), '/', -1), y = SUBSTRING_INDEX(d, '/', -1);
   IF y < 100 THEN SET y = y + 2000; END IF;
   IF (b > 12 AND a <= 12) OR t REGEXP ' [AP]M$' THEN
-    RETURN STR_TO_DATE(CONCAT(y, '-', a, '-', b), '%Y-%m-%d');
+    RETURN DATE_ADD(STR_TO_DATE(CONCAT(y, '-', a, '-', b), '%Y-%m-%d'), INTERVAL 0 DAY);
   END IF;
-  RETURN STR_TO_DATE(CONCAT(y, '-', b, '-', a), '%Y-%m-%d');
+  -- DATE_ADD gives NULL for a day the month has not (31/02), which STR_TO_DATE lets through.
+  RETURN DATE_ADD(STR_TO_DATE(CONCAT(y, '-', b, '-', a), '%Y-%m-%d'), INTERVAL 0 DAY);
 END
 GO
 -- A DateTime as .NET writes it in the client's culture (ToString, CStr): month first when joined by '/'
