@@ -267,7 +267,7 @@ Public Class Perfiles
     ''' Deletes through admi_Elimina_Perfil. An ID of 0 returns a message without a query.
     ''' </summary>
     Public Sub Eliminar()
-
+        _Error = ""
         If _IDPerfil = 0 Or _IDPerfil = 0 Then
             _Error = "Debe ingresar código del Perfil (campo numerico de dos digitos enteros menor a 99)."
             Exit Sub

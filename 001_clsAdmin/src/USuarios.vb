@@ -435,6 +435,7 @@ Public Class USuarios
     End Function
 
     Public Sub Eliminar()
+        _Error = ""
         Try
             If _Codigo = "" Then
                 Throw New Exception("Debe ingresar código del Usuario.")
