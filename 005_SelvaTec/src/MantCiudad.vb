@@ -145,13 +145,11 @@ Public Class MantCiudad
 
         _clsCiudad.IDCiudad = Val(TxtCodigo.Text)
         _clsCiudad.Descripcion = TxtDescripcion.Text
-        ' Unlike search and delete, which treat an empty msgError as success, saving treats only
-        ' "OK" as success and shows any other text.
         _clsCiudad.IDPais = IIf(cboPais.SelectedIndex = -1, 0, cboPais.SelectedValue.ToString)
 
         _clsCiudad.Grabar()
 
-        If _clsCiudad.msgError = "OK" Then
+        If _clsCiudad.msgError = "" Then
             Call Limpiar_Campos()
         Else
             MsgBox(_clsCiudad.msgError)

@@ -107,7 +107,6 @@ Public Class MantComunas
         ' Val turns "07" into 7, and an empty field into 0.
         _clsComunas.IDComuna = Val(txtCodigo.Text)
         _clsComunas.Buscar()
-        ' Here an empty msgError means success, while Grabar_Click expects "OK".
         If _clsComunas.msgError = "" Then
             txtDescripcion.Text = _clsComunas.Descripcion
             txtCONARA.Text = _clsComunas.CONARA
@@ -140,9 +139,7 @@ Public Class MantComunas
         _clsComunas.CONARA = txtCONARA.Text
         _clsComunas.Tesoreria = txtTesoreria.Text
         _clsComunas.Grabar()
-        ' Grabar signals success with "OK", unlike Buscar and Eliminar, which use an empty
-        ' msgError.
-        If _clsComunas.msgError = "OK" Then
+        If _clsComunas.msgError = "" Then
             Limpiar_Campos()
         Else
             MsgBox(_clsComunas.msgError)

@@ -94,8 +94,7 @@ Public Class MantPais
         _clsPais.CodigoAduna = Val(txtCodAduana.Text)
         _clsPais.Grabar()
 
-        ' Save reports success as "OK", while lookup and delete report it as an empty message.
-        If _clsPais.msgError = "OK" Then
+        If _clsPais.msgError = "" Then
             Call Limpiar_Campos()
         Else
             MsgBox(_clsPais.msgError)

@@ -127,9 +127,7 @@ Public Class MantProvincias
         _clsProvincia.Descripcion = TxtDescripcion.Text
         _clsProvincia.Capital = TxtCapital.Text
         _clsProvincia.Grabar()
-        ' Save reports success as "OK", while Buscar and Eliminar report success as an empty
-        ' msgError.
-        If _clsProvincia.msgError = "OK" Then
+        If _clsProvincia.msgError = "" Then
             Limpiar_Campos()
         Else
             MsgBox(_clsProvincia.msgError)

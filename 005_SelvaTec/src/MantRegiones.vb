@@ -100,9 +100,7 @@ Public Class MantRegiones
         _clsRegion.Capital = txtCapital.Text
 
         _clsRegion.Grabar()
-        ' Grabar signals success with msgError "OK", while Buscar and Eliminar signal it with an
-        ' empty msgError.
-        If _clsRegion.msgError = "OK" Then
+        If _clsRegion.msgError = "" Then
             Limpiar_Campos()
         Else
             MsgBox(_clsRegion.msgError)
