@@ -169,7 +169,7 @@ Public Class MantComunas
     Private Sub cboRegion_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboRegion.SelectedIndexChanged
         ' Reloads the provinces for the chosen region, passing 0 when no region is selected. This
         ' handler also fires when Posicionar_ComboBox moves cboRegion.
-        _clsProvincia.Llenar_cboProvinciaWinForms(cboProvincia, IIf(cboRegion.SelectedIndex = -1, 0, cboRegion.SelectedValue))
+        _clsProvincia.Llenar_cboProvinciaWinForms(cboProvincia, IIf(cboRegion.SelectedIndex = -1, 0, Rescata_Codigo_Combo(cboRegion)))
     End Sub
 
     Private Sub Buscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buscar.Click

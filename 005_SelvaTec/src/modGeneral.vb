@@ -288,15 +288,15 @@ Module modGeneral
 
 
     ''' <summary>
-    ''' Returns the text before the first "|", for example "07|Name" gives "07". Text without "|"
-    ''' comes back whole, and empty text gives "".
+    ''' Returns the code of the selected item: the value of a bound combo, otherwise the text
+    ''' after the last "|" (the fillers write the description, 200 spaces, "|" and the id).
     ''' </summary>
     Public Function Rescata_Codigo_Combo(ByVal cb As System.Windows.Forms.ComboBox)
         Dim Code As String = ""
         Dim slide() As String = cb.Text.Split("|")
 
         If slide.Length > 0 Then
-            Code = slide(0)
+            Code = If(cb.ValueMember <> "", CStr(cb.SelectedValue), slide(slide.Length - 1))
         End If
 
         Return Code
