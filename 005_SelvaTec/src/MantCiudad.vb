@@ -72,7 +72,7 @@ Public Class MantCiudad
         If e.KeyCode = Keys.F2 Then
             strRetorno = ""
             ' strRetorno is cleared first so closing the dialog without a choice loads nothing.
-            BPais.ShowDialog()
+            BCiudad.ShowDialog()
             If Trim(strRetorno) <> "" Then
                 ' The lookup returns "country|code", so "5|12" selects country 5 and loads code
                 ' 12.
