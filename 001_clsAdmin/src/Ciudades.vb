@@ -459,8 +459,8 @@ Public Class Ciudades
                 cbo.ValueMember = "PAIS_PAICIU"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message
@@ -490,8 +490,8 @@ Public Class Ciudades
                 cbo.ValueMember = "CIUD_ID"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message

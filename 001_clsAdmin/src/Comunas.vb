@@ -515,8 +515,8 @@ Public Class Comunas
                 cbo.ValueMember = "comu_regprocom"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
             objDataAdapter1.Dispose()
             c1.CerrarConexion(Me._Conn)
@@ -549,8 +549,8 @@ Public Class Comunas
                 cbo.ValueMember = "COMU_ID"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
             objDataAdapter1.Dispose()
             c1.CerrarConexion(Me._Conn)

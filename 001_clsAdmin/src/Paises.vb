@@ -341,8 +341,8 @@ Public Class Paises
                 cbo.ValueMember = "PAIS_ID_PAIS"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, " ")
-                cbo.Items(0).Value = ""
+                dsDataset.Tables(0).Rows.InsertAt(dsDataset.Tables(0).NewRow(), 0)
+                dsDataset.Tables(0).Rows(0)(cbo.DisplayMember) = " "
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message
@@ -386,8 +386,8 @@ Public Class Paises
                 cbo.ValueMember = "PAIS_ID_PAIS"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message
