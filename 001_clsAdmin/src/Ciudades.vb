@@ -254,7 +254,7 @@ Public Class Ciudades
     Public Sub Eliminar()
         Dim cmd As OleDbCommand
         Dim cnn As Conection.Conexion
-
+        _Error = ""
         If _IDPais = "" Then
             _Error = "Debe ingresar código del País."
             Exit Sub

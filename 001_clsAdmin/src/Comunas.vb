@@ -291,6 +291,7 @@ Public Class Comunas
     ''' as Buscar.
     ''' </summary>
     Public Sub Eliminar()
+        Me._Error = ""
         If Me._IDRegion = 0 Then Me._Error &= vbCrLf & "Debe ingresar código de la Región (campo numerico de dos digitos enteros)."
         If Not (IsNumeric(Me._IDRegion)) Then Me._Error &= vbCrLf & "El Código de la Región debe ser un campo numerico de dos digitos."
         If Me._IDProvincia = 0 Then Me._Error &= vbCrLf & "Debe ingresar código de la Provincia (campo numerico de dos digitos enteros)."

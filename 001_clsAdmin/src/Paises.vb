@@ -263,7 +263,7 @@ Public Class Paises
         End If
     End Sub
     Public Sub Eliminar()
-
+        _Error = ""
         If _IDPais = "" Then
             _Error = "Debe ingresar código del País."
             Exit Sub

@@ -267,6 +267,7 @@ Public Class Provincias
         End If
     End Sub
     Public Sub Eliminar()
+        _Error = ""
         If _IDRegion = 0 Then
             _Error = "Debe ingresar código de la Provincia (campo numerico de dos digitos enteros)."
             Exit Sub

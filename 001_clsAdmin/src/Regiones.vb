@@ -289,6 +289,7 @@ Public Class Regiones
 
     End Sub
     Public Sub Eliminar()
+        _Error = ""
         If _IDRegion = Nothing Then
             _Error = "Debe ingresar código de la Región (campo numerico de dos digitos enteros)."
             Exit Sub
