@@ -291,6 +291,7 @@ Public Class Comunas
     ''' as Buscar.
     ''' </summary>
     Public Sub Eliminar()
+        Me._Error = ""
         If Me._IDRegion = 0 Then Me._Error &= vbCrLf & "Debe ingresar código de la Región (campo numerico de dos digitos enteros)."
         If Not (IsNumeric(Me._IDRegion)) Then Me._Error &= vbCrLf & "El Código de la Región debe ser un campo numerico de dos digitos."
         If Me._IDProvincia = 0 Then Me._Error &= vbCrLf & "Debe ingresar código de la Provincia (campo numerico de dos digitos enteros)."
@@ -515,8 +516,8 @@ Public Class Comunas
                 cbo.ValueMember = "comu_regprocom"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
             objDataAdapter1.Dispose()
             c1.CerrarConexion(Me._Conn)
@@ -549,8 +550,8 @@ Public Class Comunas
                 cbo.ValueMember = "COMU_ID"
             End If
             If AgregaVacio Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
             objDataAdapter1.Dispose()
             c1.CerrarConexion(Me._Conn)
