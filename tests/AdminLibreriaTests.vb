@@ -195,9 +195,11 @@ Public Class AdminLibreriaTests
         Next
         Dim col As New DataGridViewComboBoxColumn
         S = New Sucursal With {.strConexion = Conexion, .IDEmpresa = "76123456-0"}
-        S.Llenar_cboSucursalIDWForms(col, ds)
+        S.Llenar_cboSucursalIDWForms(col, ds, True)
+        Assert.Null(S.msgError)
         Assert.Equal(ds.Tables(0), col.DataSource)
-        Assert.Equal(1, CInt(ds.Tables(0).Rows(0)("SUCU_ID_SUCURSAL")))
+        Assert.Equal("-- vacio --", ds.Tables(0).Rows(0)("SUCU_DESCRIPCION"))
+        Assert.Equal(1, CInt(ds.Tables(0).Rows(1)("SUCU_ID_SUCURSAL")))
     End Sub
 
     <Fact>

@@ -216,8 +216,8 @@ Public Class Sucursal
                 cbo.ValueMember = "SUCU_ID_SUCURSAL"
             End If
             If AgregaVacio = True Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." + vbCrLf + ex.Message + ""
@@ -249,8 +249,8 @@ Public Class Sucursal
                 cbo.ValueMember = "SUCU_ID_SUCURSAL"
             End If
             If AgregaVacio = True Then
-                cbo.Items.Insert(0, "-- vacio --")
-                cbo.Items(0).Value = ""
+                ds.Tables(0).Rows.InsertAt(ds.Tables(0).NewRow(), 0)
+                ds.Tables(0).Rows(0)(cbo.DisplayMember) = "-- vacio --"
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." + vbCrLf + ex.Message + ""
