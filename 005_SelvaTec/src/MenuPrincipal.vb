@@ -311,7 +311,7 @@ Public Class MenuPrincipal
                 Formulario.StartPosition = FormStartPosition.CenterScreen
                 Formulario.Show()
             Else
-                Dim DLLsistema As String = grl_DirSist & "\" & IDSistema & ".DLL"
+                Dim DLLsistema As String = IO.Path.Combine(grl_DirSist, IDSistema & ".dll")
                 Dim redLib As System.Reflection.Assembly
                 Dim Formulario As Form
                 redLib = System.Reflection.Assembly.LoadFile(DLLsistema)
