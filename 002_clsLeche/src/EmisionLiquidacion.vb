@@ -70,9 +70,9 @@ Public Class EmisionLiquidacion
 
         FontTimes = BaseFont.CreateFont(BaseFont.COURIER, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         FontTimes8 = BaseFont.CreateFont(BaseFont.COURIER_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
-        ' Arial is loaded from the Windows fonts folder with Identity-H so that accented Spanish
-        ' characters render. The file must exist on the machine that generates the PDF.
-        _FontTimesN = BaseFont.CreateFont("C:\\windows\\Fonts\\Arial.ttf", BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
+        ' The Arial-metric TrueType font named by the FuentePDF setting is loaded with Identity-H
+        ' so that accented Spanish characters render. The file must exist on this machine.
+        _FontTimesN = BaseFont.CreateFont(System.Configuration.ConfigurationManager.AppSettings("FuentePDF"), BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
         FontTimesIta = BaseFont.CreateFont(BaseFont.COURIER_OBLIQUE, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
 
         _bfFontTimesB = BaseFont.CreateFont(BaseFont.TIMES_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
@@ -328,7 +328,7 @@ Public Class EmisionLiquidacion
 
         FontTimes = BaseFont.CreateFont(BaseFont.COURIER, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         FontTimes8 = BaseFont.CreateFont(BaseFont.COURIER_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
-        _FontTimesN = BaseFont.CreateFont("C:\\windows\\Fonts\\Arial.ttf", BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
+        _FontTimesN = BaseFont.CreateFont(System.Configuration.ConfigurationManager.AppSettings("FuentePDF"), BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
         FontTimesIta = BaseFont.CreateFont(BaseFont.COURIER_OBLIQUE, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
 
         _bfFontTimesB = BaseFont.CreateFont(BaseFont.TIMES_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)

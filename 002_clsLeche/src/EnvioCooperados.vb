@@ -63,9 +63,9 @@ Public Class EnvioCooperados
 
         Dim bf1 As BaseFont = BaseFont.CreateFont(BaseFont.COURIER, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         Dim bf2 As BaseFont = BaseFont.CreateFont(BaseFont.COURIER_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
-        ' Arial is read from this path, so the file must exist on the machine that runs this.
+        ' The font file named by the FuentePDF setting must exist on the machine that runs this.
         ' Identity-H lets any Unicode character in the member name print.
-        Dim bf3 As BaseFont = BaseFont.CreateFont("C:\\windows\\Fonts\\Arial.ttf", BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
+        Dim bf3 As BaseFont = BaseFont.CreateFont(System.Configuration.ConfigurationManager.AppSettings("FuentePDF"), BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
         Dim bf4 As BaseFont = BaseFont.CreateFont(BaseFont.COURIER_OBLIQUE, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         Dim bf5 As BaseFont = BaseFont.CreateFont(BaseFont.TIMES_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
 

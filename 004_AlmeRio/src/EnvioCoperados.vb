@@ -25,7 +25,7 @@ Public Class EnvioCoperados
         If _clsEnvio.dsliquidacion.Tables(0).Rows.Count > 0 Then
           Dim bytes() As Byte = Nothing
           ' Every member reuses this file. It is closed before Send attaches it.
-          Dim strPath As String = "c:\FacturaLeche.PDF"
+          Dim strPath As String = config.AppSettings.Settings("EnvioCooperadoPDF").Value
           Dim fs As FileStream = New FileStream(strPath, FileMode.Create)
           _clsEnvio.GenPDF(bytes, CStr(_clsEnvio.dsCoperados.Tables(0).Rows(i).Item("PROD_RAZON_SOCIAL")), _
                                                                              Format(Convert.ToDateTime(txtPeriodo.Text), "y"))
