@@ -1135,11 +1135,11 @@ Public Class EmisionLiquidacion
 
         objDoc.Close()
         ms.Close()
-        ' Advances nroCheque past the pages this statement used. pagenumber holds the last page
-        ' started, so a start number of 500 on a 3-page document leaves nroCheque at 502, the
-        ' number for the final page. This happens even when LIQ_TOTAL is not positive and no
-        ' cheque number was printed.
-        nroCheque = oHLPeventPDF.pagenumber + nroCheque - 1
+        ' Advances nroCheque past the pages this statement used. A start number of 500 on a
+        ' 3-page document leaves nroCheque at 502, the number for the final page. This happens
+        ' even when LIQ_TOTAL is not positive and no cheque number was printed. Close starts one
+        ' more page in iTextSharp.LGPLv2.Core, so pagenumber is the page count plus one here.
+        nroCheque = oHLPeventPDF.pagenumber + nroCheque - 2
 
         PDFArray = ms.ToArray()
     End Sub
