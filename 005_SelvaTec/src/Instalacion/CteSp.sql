@@ -1590,7 +1590,8 @@ END
 GO
 -- Settlement statement of a fortnight for a producer code (empty code: every producer settled).
 -- 0: one row per plant with the header and totals; 1 documents paid; 2 other charges (CAD
--- cargos); 3 credits (CAD abonos). Tables 1 to 3 end with a total row per producer.
+-- cargos); 3 credits (CAD abonos). Tables 1 to 3 end with a total row per producer. The amount to
+-- pay comes in whole pesos: the cheque writes it in words.
 CREATE PROCEDURE LiqLeche_Liquidacion(IN Periodo VARCHAR(10), IN Quincena INT, IN coperado VARCHAR(20))
 BEGIN
   DECLARE vPer CHAR(7) DEFAULT LiqLeche_fnPeriodo(Periodo);
@@ -1598,7 +1599,7 @@ BEGIN
   SELECT p.PROD_CODIGO, p.PROD_RAZON_SOCIAL, LiqLeche_fnRut(p.PROD_RUT, p.PROD_DV) AS PROD_RUT, p.PROD_DIRECCION,
          IFNULL((SELECT c.CIUD_DESCRIPCION FROM CIUDAD c WHERE c.CIUD_ID = p.PROD_CIUDAD LIMIT 1), '') AS CIUD_DESCRIPCION,
          IFNULL(t.PLAT_NOMBRE, '') AS PLAT_NOMBRE, IFNULL(t.TotProd, 0) AS TotProd, k.TotDoc, k.TotCar, k.TotAbo,
-         k.TotAbo - k.TotCar - k.TotDoc AS TotCAD, l.LIQ_TOTAL, l.LIQ_ID, l.PROD_ID
+         k.TotAbo - k.TotCar - k.TotDoc AS TotCAD, ROUND(l.LIQ_TOTAL, 0) AS LIQ_TOTAL, l.LIQ_ID, l.PROD_ID
     FROM LIQUIDACION l
     JOIN PRODUCTORES p ON p.PROD_ID = l.PROD_ID
     JOIN (SELECT l2.LIQ_ID,
