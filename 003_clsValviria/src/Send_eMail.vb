@@ -121,6 +121,8 @@ Public Class Send_eMail
             ' cannot catch SmtpException specifically.
             Throw New Exception(ex.Message)
 
+        Finally
+            objMail.Attachments.Dispose()
         End Try
 
     End Function
