@@ -244,10 +244,10 @@ Public Class ConfecLiquidacion
             For Each fila As DataGridViewRow In dgvFacturas.Rows
                 If Not IsDBNull(fila.Cells("SALD_LIQUIDA").Value) Then
                     If fila.Cells("SALD_LIQUIDA").Value = True Then
-                        ' Only invoices flagged to settle count, and each one counts at its full
-                        ' SALD_MONTO. The DBNull check keeps a null flag from reaching the Boolean
-                        ' comparison.
-                        txtTotOtrosDoc.Text = CType(txtTotOtrosDoc.Text, Decimal) + CType(fila.Cells("SALD_MONTO").Value, Decimal)
+                        ' Only invoices flagged to settle count, each one at what it pays now
+                        ' (SALD_MONTO_PAGO, less than SALD_MONTO when it is split into instalments).
+                        ' The DBNull check keeps a null flag from reaching the Boolean comparison.
+                        txtTotOtrosDoc.Text = CType(txtTotOtrosDoc.Text, Decimal) + CType(fila.Cells("SALD_MONTO_PAGO").Value, Decimal)
                     End If
                 End If
             Next
