@@ -217,6 +217,7 @@ Public Class ConfecLiquidacion
 
     Private Sub dgvFacturas_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFacturas.CellContentClick
         Try
+            dgvFacturas.CommitEdit(DataGridViewDataErrorContexts.Commit)
             ' Seleccion works as a single choice: ticking one row clears all others. Cuotas and
             ' Prorroga act on one selected row.
             If dgvFacturas.Columns(e.ColumnIndex).Name = "Seleccion" Then
@@ -330,6 +331,7 @@ Public Class ConfecLiquidacion
 
     Private Sub dgvAbonos_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAbonos.CellContentClick
         Try
+            dgvAbonos.CommitEdit(DataGridViewDataErrorContexts.Commit)
 
             If dgvAbonos.Columns(e.ColumnIndex).Name = "LICA_LIQUIDAA" Then
                 calcular_Totales()
@@ -347,6 +349,7 @@ Public Class ConfecLiquidacion
 
     Private Sub dgvCargos_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvCargos.CellContentClick
         Try
+            dgvCargos.CommitEdit(DataGridViewDataErrorContexts.Commit)
 
             If dgvCargos.Columns(e.ColumnIndex).Name = "LICA_LIQUIDAC" Then
                 calcular_Totales()
