@@ -163,11 +163,11 @@ Public Class Cuotas
             ' Net and IVA may be split together, but neither with the total. Detaching a tab only
             ' hides it, so it can be attached again later.
             If chkNeto.Checked = True Then
+                tabTotal.Parent = Nothing
                 tabNeto.Parent = TabControl1
                 If chkIva.Checked <> True Then
                     tabIVA.Parent = Nothing
                 End If
-                tabTotal.Parent = Nothing
                 chkTotal.Checked = False
             Else
                 ' The grid is emptied as well as hidden, because Grabar_Click saves every row of
@@ -225,8 +225,8 @@ Public Class Cuotas
                 If chkNeto.Checked <> True Then
                     tabNeto.Parent = Nothing
                 End If
-                tabIVA.Parent = TabControl1
                 tabTotal.Parent = Nothing
+                tabIVA.Parent = TabControl1
                 chkTotal.Checked = False
             Else
                 tabIVA.Parent = Nothing
