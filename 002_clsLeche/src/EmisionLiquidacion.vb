@@ -70,9 +70,9 @@ Public Class EmisionLiquidacion
 
         FontTimes = BaseFont.CreateFont(BaseFont.COURIER, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         FontTimes8 = BaseFont.CreateFont(BaseFont.COURIER_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
-        ' Arial is loaded from the Windows fonts folder with Identity-H so that accented Spanish
-        ' characters render. The file must exist on the machine that generates the PDF.
-        _FontTimesN = BaseFont.CreateFont("C:\\windows\\Fonts\\Arial.ttf", BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
+        ' The Arial-metric TrueType font named by the FuentePDF setting is loaded with Identity-H
+        ' so that accented Spanish characters render. The file must exist on this machine.
+        _FontTimesN = BaseFont.CreateFont(System.Configuration.ConfigurationManager.AppSettings("FuentePDF"), BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
         FontTimesIta = BaseFont.CreateFont(BaseFont.COURIER_OBLIQUE, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
 
         _bfFontTimesB = BaseFont.CreateFont(BaseFont.TIMES_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
@@ -328,7 +328,7 @@ Public Class EmisionLiquidacion
 
         FontTimes = BaseFont.CreateFont(BaseFont.COURIER, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         FontTimes8 = BaseFont.CreateFont(BaseFont.COURIER_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
-        _FontTimesN = BaseFont.CreateFont("C:\\windows\\Fonts\\Arial.ttf", BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
+        _FontTimesN = BaseFont.CreateFont(System.Configuration.ConfigurationManager.AppSettings("FuentePDF"), BaseFont.IDENTITY_H, BaseFont.NOT_EMBEDDED)
         FontTimesIta = BaseFont.CreateFont(BaseFont.COURIER_OBLIQUE, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
 
         _bfFontTimesB = BaseFont.CreateFont(BaseFont.TIMES_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
@@ -1135,11 +1135,11 @@ Public Class EmisionLiquidacion
 
         objDoc.Close()
         ms.Close()
-        ' Advances nroCheque past the pages this statement used. pagenumber holds the last page
-        ' started, so a start number of 500 on a 3-page document leaves nroCheque at 502, the
-        ' number for the final page. This happens even when LIQ_TOTAL is not positive and no
-        ' cheque number was printed.
-        nroCheque = oHLPeventPDF.pagenumber + nroCheque - 1
+        ' Advances nroCheque past the pages this statement used. A start number of 500 on a
+        ' 3-page document leaves nroCheque at 502, the number for the final page. This happens
+        ' even when LIQ_TOTAL is not positive and no cheque number was printed. Close starts one
+        ' more page in iTextSharp.LGPLv2.Core, so pagenumber is the page count plus one here.
+        nroCheque = oHLPeventPDF.pagenumber + nroCheque - 2
 
         PDFArray = ms.ToArray()
     End Sub

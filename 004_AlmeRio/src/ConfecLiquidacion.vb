@@ -217,6 +217,7 @@ Public Class ConfecLiquidacion
 
     Private Sub dgvFacturas_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFacturas.CellContentClick
         Try
+            dgvFacturas.CommitEdit(DataGridViewDataErrorContexts.Commit)
             ' Seleccion works as a single choice: ticking one row clears all others. Cuotas and
             ' Prorroga act on one selected row.
             If dgvFacturas.Columns(e.ColumnIndex).Name = "Seleccion" Then
@@ -244,10 +245,10 @@ Public Class ConfecLiquidacion
             For Each fila As DataGridViewRow In dgvFacturas.Rows
                 If Not IsDBNull(fila.Cells("SALD_LIQUIDA").Value) Then
                     If fila.Cells("SALD_LIQUIDA").Value = True Then
-                        ' Only invoices flagged to settle count, and each one counts at its full
-                        ' SALD_MONTO. The DBNull check keeps a null flag from reaching the Boolean
-                        ' comparison.
-                        txtTotOtrosDoc.Text = CType(txtTotOtrosDoc.Text, Decimal) + CType(fila.Cells("SALD_MONTO").Value, Decimal)
+                        ' Only invoices flagged to settle count, each one at what it pays now
+                        ' (SALD_MONTO_PAGO, less than SALD_MONTO when it is split into instalments).
+                        ' The DBNull check keeps a null flag from reaching the Boolean comparison.
+                        txtTotOtrosDoc.Text = CType(txtTotOtrosDoc.Text, Decimal) + CType(fila.Cells("SALD_MONTO_PAGO").Value, Decimal)
                     End If
                 End If
             Next
@@ -330,6 +331,7 @@ Public Class ConfecLiquidacion
 
     Private Sub dgvAbonos_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAbonos.CellContentClick
         Try
+            dgvAbonos.CommitEdit(DataGridViewDataErrorContexts.Commit)
 
             If dgvAbonos.Columns(e.ColumnIndex).Name = "LICA_LIQUIDAA" Then
                 calcular_Totales()
@@ -347,6 +349,7 @@ Public Class ConfecLiquidacion
 
     Private Sub dgvCargos_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvCargos.CellContentClick
         Try
+            dgvCargos.CommitEdit(DataGridViewDataErrorContexts.Commit)
 
             If dgvCargos.Columns(e.ColumnIndex).Name = "LICA_LIQUIDAC" Then
                 calcular_Totales()
