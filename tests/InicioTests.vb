@@ -36,4 +36,22 @@ Public Class InicioTests
         Assert.Equal({"Acceso Denegado."}, textos)
         Assert.NotEqual(DialogResult.OK, Acceso.DialogResult)
     End Sub
+
+    <Fact>
+    Public Sub MenuAbreCadaFormulario()
+        Dim Menu As MenuPrincipal = MenuIngresado()
+        Dim Abiertos As New List(Of String)
+        For Sistema As Integer = 0 To Menu.cboSistemas.Items.Count - 1
+            For Each Item As ToolStripMenuItem In Opciones(Menu, Sistema)
+                Assert.Empty(Mensajes(Sub() Item.PerformClick()))
+                Abiertos.Add(Menu.ActiveMdiChild.GetType().FullName)
+                Assert.Equal(Item.Name, Menu.ActiveMdiChild.GetType().Name)
+                ' Leaving a period field validates it (as coded, a yyyy-MM text is refused once).
+                Mensajes(Sub() Menu.ActiveMdiChild.Dispose())
+            Next
+        Next
+        Assert.Equal(22, Abiertos.Distinct().Count())
+        Assert.Contains("SelvaTec.MantPais", Abiertos)
+        Assert.Contains("AlmeRio.ConfecLiquidacion", Abiertos)
+    End Sub
 End Class

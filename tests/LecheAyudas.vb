@@ -22,14 +22,7 @@ Public MustInherit Class PruebaLeche
     ''' <summary>Logs in (ADMIN) when the main menu is not open, chooses AlmeRio and clicks the
     ''' menu option that opens the form named url; returns the form.</summary>
     Protected Shared Function Abrir(ByVal url As String) As Form
-        Dim Menu As MenuPrincipal = SelvaTec.My.MyProject.Forms.MenuPrincipal
-        If Not Menu.Visible Then
-            Dim Acceso As New ControlAcceso
-            Acceso.txtUsuario.Text = "admin"
-            Acceso.txtPassword.Text = "admin"
-            Assert.Empty(Mensajes(Sub() Pulsar(Acceso.cmdAceptar)))
-            Menu = SelvaTec.My.MyProject.Forms.MenuPrincipal
-        End If
+        Dim Menu As MenuPrincipal = MenuIngresado()
         For i As Integer = 0 To Menu.grdSistema.Rows.Count - 1
             If CStr(Menu.grdSistema.Item(2, i).Value) = "AlmeRio" Then Menu.cboSistemas.SelectedIndex = i
         Next

@@ -96,7 +96,7 @@ Public Class LecheMaestrosTests
         Forma.chkCargo.Checked = True
         Forma.txtValor.Text = "1234"
         Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-        Assert.Equal("Descuento de prueba|1|1|1234|0.00|ADMIN", Valor("SELECT CONCAT_WS('|', MCAD_DESCRIPCION, MCAD_TIPO, MCAD_IND_TIPO_CALCULO, MCAD_VALOR, MCAD_PORCENTAJE, USER_CUENTA_INGRESO) FROM MAESTRO_CAD WHERE MCAD_CODIGO = 97"))
+        Assert.Equal("Descuento de prueba|1|1|1234|0.00|" & SelvaTec.grl_IdUsuario, Valor("SELECT CONCAT_WS('|', MCAD_DESCRIPCION, MCAD_TIPO, MCAD_IND_TIPO_CALCULO, MCAD_VALOR, MCAD_PORCENTAJE, USER_CUENTA_INGRESO) FROM MAESTRO_CAD WHERE MCAD_CODIGO = 97"))
 
         Assert.Empty(ConDialogo(Sub() Forma.Buscar.PerformClick(), Sub(d) Elegir(d, "97")))
         Assert.True(Forma.chkCargo.Checked AndAlso Forma.chkValorFijo.Checked)
@@ -178,7 +178,7 @@ Public Class LecheMaestrosTests
             Assert.Empty(Editar(Forma.dgvProductores, 1, "RUT_RELACIONADO", "15222333-1"))
             Assert.Equal("Pedro Munoz Barrientos", Forma.dgvProductores.Rows(1).Cells("PROD_RAZON_SOCIAL").Value)
             Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-            Assert.Equal("11111111|1|Productor de Prueba|2|3|0|ADMIN", Valor("SELECT CONCAT_WS('|', PROD_RUT, PROD_DV, PROD_RAZON_SOCIAL, PROD_COMUNA, PROD_CIUDAD, PROD_APL_COMISION, USER_CUENTA_INGRESO) FROM PRODUCTORES WHERE PROD_CODIGO = 110097"))
+            Assert.Equal("11111111|1|Productor de Prueba|2|3|0|" & SelvaTec.grl_IdUsuario, Valor("SELECT CONCAT_WS('|', PROD_RUT, PROD_DV, PROD_RAZON_SOCIAL, PROD_COMUNA, PROD_CIUDAD, PROD_APL_COMISION, USER_CUENTA_INGRESO) FROM PRODUCTORES WHERE PROD_CODIGO = 110097"))
             Assert.Equal("103", Plantas(110097))
             Assert.Equal("987654/2/3", Cuentas(110097))
             Assert.Equal("110004,120002", Relacionados(110097))
