@@ -47,17 +47,53 @@ Public Module Ayudas
     ''' <summary>Clicks a button of a form that is not shown (ControlAcceso's Load holds the
     ''' licence check, which the tests stay behind).</summary>
     Public Sub Pulsar(ByVal boton As Control)
-        boton.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(boton, {EventArgs.Empty})
+        Evento(boton, "OnClick", EventArgs.Empty)
     End Sub
+
+    ''' <summary>Raises a control's protected On... event method, as the user's action does.</summary>
+    Public Sub Evento(ByVal c As Object, ByVal metodo As String, ByVal args As EventArgs)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(c, {args})
+    End Sub
+
+    ''' <summary>The user leaves a field: its Validating handler runs (answered messages returned).</summary>
+    Public Function Salir(ByVal Campo As Control) As List(Of String)
+        Return Mensajes(Sub() Evento(Campo, "OnValidating", New System.ComponentModel.CancelEventArgs()))
+    End Function
+
+    ''' <summary>Runs accion, which shows a T as a dialog, and uses the dialog with manejar.</summary>
+    Public Sub Dialogo(Of T As Form)(ByVal accion As Action, ByVal manejar As Action(Of T))
+        Dim usado As Boolean = False
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                   If f Is Nothing Then Exit Sub
+                                   reloj.Stop()
+                                   usado = True
+                                   manejar(f)
+                                   If f.Visible Then f.Close()
+                               End Sub
+        reloj.Start()
+        Try
+            accion()
+        Finally
+            reloj.Dispose()
+        End Try
+        Assert.True(usado)
+    End Sub
+
+    ''' <summary>Logs in through ControlAcceso; returns the messages shown.</summary>
+    Public Function Entrar(ByVal usuario As String, ByVal clave As String) As List(Of String)
+        Dim Acceso As New SelvaTec.ControlAcceso
+        Acceso.txtUsuario.Text = usuario
+        Acceso.txtPassword.Text = clave
+        Return Mensajes(Sub() Pulsar(Acceso.cmdAceptar))
+    End Function
 
     ''' <summary>The main menu after ADMIN's login through ControlAcceso, as the program opens it.</summary>
     Public Function MenuIngresado() As SelvaTec.MenuPrincipal
         Dim Menu As SelvaTec.MenuPrincipal = SelvaTec.My.MyProject.Forms.MenuPrincipal
         If Not Menu.Visible Then
-            Dim Acceso As New SelvaTec.ControlAcceso
-            Acceso.txtUsuario.Text = "ADMIN"
-            Acceso.txtPassword.Text = "admin"
-            Assert.Empty(Mensajes(Sub() Pulsar(Acceso.cmdAceptar)))
+            Assert.Empty(Entrar("ADMIN", "admin"))
             Menu = SelvaTec.My.MyProject.Forms.MenuPrincipal
         End If
         Return Menu
@@ -90,6 +126,13 @@ Public Module Ayudas
             Next
         Next
         Throw New ArgumentException(Formulario)
+    End Function
+
+    ''' <summary>Opens the form of type T from its menu option.</summary>
+    Public Function Abrir(Of T As Form)() As T
+        Dim Forma As T = CType(Abrir(GetType(T).Name), T)
+        Assert.True(Forma.Visible)
+        Return Forma
     End Function
 
     ''' <summary>Reads the test database: sql with ? markers, filled in order by valores.</summary>

@@ -1,47 +1,14 @@
-Imports System.ComponentModel
-Imports System.Reflection
 Imports SelvaTec
 
 ''' <summary>Countries, regions, provinces, cities and communes: the forms opened from the main
 ''' menu and driven like a user (type, leave the field, press the toolbar, pick in the search
 ''' dialog), and the clsAdmin fillers as a WinForms or web caller uses them.</summary>
 Public Class GeografiaTests
-    Private Shared Menu As MenuPrincipal
-
     Public Sub New()
         Instalacion.Preparar()
     End Sub
 
     ' --- driving the program ---
-
-    ''' <summary>Logs in (once), picks the SelvaTec system and clicks the menu entry of url.</summary>
-    Private Shared Function Abrir(Of T As Form)(ByVal url As String) As T
-        If Menu Is Nothing OrElse Menu.IsDisposed OrElse Not Menu.Visible Then
-            Dim Acceso As New ControlAcceso
-            Acceso.txtUsuario.Text = "admin"
-            Acceso.txtPassword.Text = "admin"
-            Assert.Empty(Mensajes(Sub() Pulsar(Acceso.cmdAceptar)))
-            Menu = SelvaTec.My.MyProject.Forms.MenuPrincipal
-            Dim fila As Integer = Enumerable.Range(0, Menu.grdSistema.Rows.Count).First(Function(i) CStr(Menu.grdSistema.Item(2, i).Value) = "SelvaTec")
-            Menu.grdSistema.CurrentCell = Menu.grdSistema.Item(1, fila)
-            Evento(Menu.grdSistema, "OnCellClick", New DataGridViewCellEventArgs(1, fila))
-        End If
-        Dim Opcion As ToolStripMenuItem = Menu.m_admin.Items.OfType(Of ToolStripMenuItem) _
-            .SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)).First(Function(m) m.Name = url)
-        Assert.Empty(Mensajes(Sub() Opcion.PerformClick()))
-        Dim Forma As T = Menu.MdiChildren.OfType(Of T)().Last()
-        Assert.True(Forma.Visible)
-        Return Forma
-    End Function
-
-    Private Shared Sub Evento(ByVal c As Object, ByVal metodo As String, ByVal args As EventArgs)
-        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(c, {args})
-    End Sub
-
-    ''' <summary>The user leaves the field (its Validating runs the lookup); returns the messages.</summary>
-    Private Shared Function Salir(ByVal c As Control) As List(Of String)
-        Return Mensajes(Sub() Evento(c, "OnValidating", New CancelEventArgs()))
-    End Function
 
     Private Shared Function F2(ByVal c As Control) As Action
         Return Sub() Evento(c, "OnKeyDown", New KeyEventArgs(Keys.F2))
@@ -50,26 +17,14 @@ Public Class GeografiaTests
     ''' <summary>Runs accion; in the search dialog T it opens, types filtro into the text box,
     ''' presses Buscar and double-clicks the first row. Returns the messages shown.</summary>
     Private Shared Function Elegir(Of T As Form)(ByVal accion As Action, ByVal filtro As String) As List(Of String)
-        Dim hecho As Boolean = False
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                   If hecho OrElse d Is Nothing Then Exit Sub
-                                   hecho = True
-                                   d.Controls.Find(If(TypeOf d Is BComuna, "txtDescripcion", "txtBuscar"), True)(0).Text = filtro
-                                   CType(d.Controls.Find("btnBuscar", True)(0), Button).PerformClick()
-                                   Dim grd = CType(d.Controls.Find("grdBuscar", True)(0), DataGridView)
-                                   grd.CurrentCell = grd.Rows(0).Cells(0)
-                                   grd.Rows(0).Selected = True
-                                   Evento(grd, "OnDoubleClick", EventArgs.Empty)
-                               End Sub
-        reloj.Start()
-        Try
-            Return Mensajes(accion)
-        Finally
-            reloj.Dispose()
-            Assert.True(hecho)
-        End Try
+        Return Mensajes(Sub() Dialogo(Of T)(accion, Sub(d)
+                                                         d.Controls.Find(If(TypeOf d Is BComuna, "txtDescripcion", "txtBuscar"), True)(0).Text = filtro
+                                                         CType(d.Controls.Find("btnBuscar", True)(0), Button).PerformClick()
+                                                         Dim grd = CType(d.Controls.Find("grdBuscar", True)(0), DataGridView)
+                                                         grd.CurrentCell = grd.Rows(0).Cells(0)
+                                                         grd.Rows(0).Selected = True
+                                                         Evento(grd, "OnDoubleClick", EventArgs.Empty)
+                                                     End Sub))
     End Function
 
     ''' <summary>Selects the combo item whose text (before any "|") is descripcion.</summary>
@@ -88,7 +43,7 @@ Public Class GeografiaTests
     ''' <summary>Imprimir opens the viewer in the menu with the report and its 4 header parameters.</summary>
     Private Shared Sub Imprime(ByVal boton As ToolStripButton, ByVal informe As String)
         Assert.Empty(Mensajes(Sub() boton.PerformClick()))
-        Dim Visor As VisorReporte = Menu.MdiChildren.OfType(Of VisorReporte)().Last()
+        Dim Visor As VisorReporte = MenuIngresado().MdiChildren.OfType(Of VisorReporte)().Last()
         Dim Hoja As String = Visor.crvReportes.Controls(0).Text
         Assert.Contains("Informe: " & informe, Hoja)
         Assert.Contains("Razon_Social = Lecheria del Sur SpA", Hoja)
@@ -103,7 +58,7 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub Pais_GrabaNuevoBuscaPorCodigoCambiaYCancela()
-        Dim f = Abrir(Of MantPais)("MantPais")
+        Dim f = Abrir(Of MantPais)()
         f.txtCodigo.Text = "QA"
         Assert.Empty(Salir(f.txtCodigo))
         Assert.Equal("", f.txtDescripcion.Text)
@@ -134,7 +89,7 @@ Public Class GeografiaTests
     Public Sub Pais_BuscaEnDialogoPorBotonYF2YElimina()
         Dim p As New clsAdmin.Paises With {.strConexion = str_Conexion, .IDPais = "QB", .Descripcion = "Quebecia", .CodigoAduna = 5}
         p.Grabar()
-        Dim f = Abrir(Of MantPais)("MantPais")
+        Dim f = Abrir(Of MantPais)()
         Assert.Empty(Elegir(Of BPais)(Sub() f.Buscar.PerformClick(), "Quebecia"))
         Assert.Equal({"QB", "Quebecia", "5"}, {f.txtCodigo.Text, f.txtDescripcion.Text, f.txtCodAduana.Text})
         f.Cancelar.PerformClick()
@@ -148,14 +103,14 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub Pais_Imprime()
-        Imprime(Abrir(Of MantPais)("MantPais").Imprimir, "infPais")
+        Imprime(Abrir(Of MantPais)().Imprimir, "infPais")
     End Sub
 
     ' --- regions ---
 
     <Fact>
     Public Sub Region_GrabaNuevoBuscaPorCodigoCambiaYCancela()
-        Dim f = Abrir(Of MantRegiones)("MantRegiones")
+        Dim f = Abrir(Of MantRegiones)()
         f.txtCodigo.Text = "61"
         Assert.Empty(Salir(f.txtCodigo))
         Assert.False(f.Eliminar.Enabled)
@@ -186,7 +141,7 @@ Public Class GeografiaTests
     Public Sub Region_BuscaEnDialogoPorBotonYF2YElimina()
         Dim r As New clsAdmin.Regiones With {.strConexion = str_Conexion, .IDRegion = 62, .Descripcion = "Región LXII", .Nombre = "Región Dos", .Capital = "Villa Dos"}
         r.Grabar()
-        Dim f = Abrir(Of MantRegiones)("MantRegiones")
+        Dim f = Abrir(Of MantRegiones)()
         Assert.Empty(Elegir(Of BRegion)(Sub() f.Buscar.PerformClick(), "Región LXII"))
         Assert.Equal({"62", "Región Dos"}, {f.txtCodigo.Text, f.txtNombre.Text})
         f.Cancelar.PerformClick()
@@ -199,14 +154,14 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub Region_Imprime()
-        Imprime(Abrir(Of MantRegiones)("MantRegiones").Imprimir, "infRegion")
+        Imprime(Abrir(Of MantRegiones)().Imprimir, "infRegion")
     End Sub
 
     ' --- provinces ---
 
     <Fact>
     Public Sub Provincia_GrabaNuevoBuscaPorCodigoCambiaYCancela()
-        Dim f = Abrir(Of MantProvincias)("MantProvincias")
+        Dim f = Abrir(Of MantProvincias)()
         Seleccionar(f.cboRegion, "Región VIII")
         f.TxtCodigoProvincia.Text = "61"
         Assert.Empty(Salir(f.TxtCodigoProvincia))
@@ -239,7 +194,7 @@ Public Class GeografiaTests
     Public Sub Provincia_BuscaEnDialogoPorBotonYF2YElimina()
         Dim p As New clsAdmin.Provincias With {.strConexion = str_Conexion, .IDRegion = 10, .IDProvincia = 62, .Descripcion = "Chiloé", .Capital = "Castro"}
         p.Grabar()
-        Dim f = Abrir(Of MantProvincias)("MantProvincias")
+        Dim f = Abrir(Of MantProvincias)()
         Assert.Empty(Elegir(Of BProvincia)(Sub() f.Buscar.PerformClick(), "Chiloé"))
         Assert.Equal({"Región X", "62", "Castro"}, {f.cboRegion.Text, f.TxtCodigoProvincia.Text, f.TxtCapital.Text})
         f.Cancelar.PerformClick()
@@ -252,14 +207,14 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub Provincia_Imprime()
-        Imprime(Abrir(Of MantProvincias)("MantProvincias").Imprimir, "infProvincia")
+        Imprime(Abrir(Of MantProvincias)().Imprimir, "infProvincia")
     End Sub
 
     ' --- cities ---
 
     <Fact>
     Public Sub Ciudad_GrabaNuevoBuscaPorCodigoCambiaYCancela()
-        Dim f = Abrir(Of MantCiudad)("MantCiudad")
+        Dim f = Abrir(Of MantCiudad)()
         Seleccionar(f.cboPais, "Argentina")
         f.TxtCodigo.Text = "61"
         Assert.Empty(Salir(f.TxtCodigo))
@@ -291,7 +246,7 @@ Public Class GeografiaTests
     Public Sub Ciudad_BuscaEnDialogoPorBotonYF2YElimina()
         Dim c As New clsAdmin.Ciudades With {.strConexion = str_Conexion, .IDPais = "CL", .IDCiudad = 62, .Descripcion = "Punta Arenas"}
         c.Grabar()
-        Dim f = Abrir(Of MantCiudad)("MantCiudad")
+        Dim f = Abrir(Of MantCiudad)()
         Assert.Empty(Elegir(Of BCiudad)(Sub() f.Buscar.PerformClick(), "Punta Arenas"))
         Assert.Equal({"Chile", "62", "Punta Arenas"}, {f.cboPais.Text, f.TxtCodigo.Text, f.TxtDescripcion.Text})
         f.Cancelar.PerformClick()
@@ -304,14 +259,14 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub Ciudad_Imprime()
-        Imprime(Abrir(Of MantCiudad)("MantCiudad").Imprimir, "infCiudad")
+        Imprime(Abrir(Of MantCiudad)().Imprimir, "infCiudad")
     End Sub
 
     ' --- communes ---
 
     <Fact>
     Public Sub Comuna_GrabaNuevoBuscaPorCodigoCambiaYCancela()
-        Dim f = Abrir(Of MantComunas)("MantComunas")
+        Dim f = Abrir(Of MantComunas)()
         Seleccionar(f.cboRegion, "Región X")
         Assert.Equal({"Llanquihue", "Osorno"}, f.cboProvincia.Items.Cast(Of Object).Select(Function(x) CStr(x).Split("|"c)(0).Trim()))
         Seleccionar(f.cboProvincia, "Osorno")
@@ -346,7 +301,7 @@ Public Class GeografiaTests
     Public Sub Comuna_BuscaEnDialogoPorBotonYF2YElimina()
         Dim c As New clsAdmin.Comunas With {.strConexion = str_Conexion, .IDRegion = 10, .IDProvincia = 1, .IDComuna = 62, .Descripcion = "Frutillar", .CONARA = 10105, .Tesoreria = 10105}
         c.Grabar()
-        Dim f = Abrir(Of MantComunas)("MantComunas")
+        Dim f = Abrir(Of MantComunas)()
         Assert.Empty(Elegir(Of BComuna)(Sub() f.Buscar.PerformClick(), "Frutillar"))
         Assert.Equal({"Región X", "Llanquihue", "62", "Frutillar"}, {Texto(f.cboRegion), Texto(f.cboProvincia), f.txtCodigo.Text, f.txtDescripcion.Text})
         f.Cancelar.PerformClick()
@@ -359,18 +314,18 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub Comuna_Imprime()
-        Imprime(Abrir(Of MantComunas)("MantComunas").Imprimir, "infComuna")
+        Imprime(Abrir(Of MantComunas)().Imprimir, "infComuna")
     End Sub
     ' --- error paths ---
 
     <Fact>
     Public Sub CodigoVacioOFaltanteMuestraSuMensaje()
-        Dim r = Abrir(Of MantRegiones)("MantRegiones")
+        Dim r = Abrir(Of MantRegiones)()
         r.txtCodigo.Text = "00"
         Assert.Equal({"Debe ingresar código de la Región (campo numerico de dos digitos enteros)."}, Salir(r.txtCodigo))
         r.txtCodigo.Text = ""
         r.Close()
-        Dim p = Abrir(Of MantProvincias)("MantProvincias")
+        Dim p = Abrir(Of MantProvincias)()
         p.TxtCodigoProvincia.Text = "1"
         Assert.Equal({"Debe seleccionar una Región."}, Salir(p.TxtCodigoProvincia))
         Seleccionar(p.cboRegion, "Región X")
@@ -378,7 +333,7 @@ Public Class GeografiaTests
         Assert.Equal({"Debe ingresar código de la Provincia (campo numerico de dos digitos enteros)."}, Salir(p.TxtCodigoProvincia))
         p.TxtCodigoProvincia.Text = ""
         p.Close()
-        Dim c = Abrir(Of MantCiudad)("MantCiudad")
+        Dim c = Abrir(Of MantCiudad)()
         c.TxtCodigo.Text = "1"
         Assert.Equal({"Debe seleccionar un País."}, Salir(c.TxtCodigo))
         Seleccionar(c.cboPais, "Chile")
@@ -386,7 +341,7 @@ Public Class GeografiaTests
         Assert.Equal({"Debe ingresar código de Ciudad (campo numerico de dos digitos enteros)."}, Salir(c.TxtCodigo))
         c.TxtCodigo.Text = ""
         c.Close()
-        Dim m = Abrir(Of MantComunas)("MantComunas")
+        Dim m = Abrir(Of MantComunas)()
         m.txtCodigo.Text = "1"
         Assert.Equal({"Debe seleccionar una Región."}, Salir(m.txtCodigo))
         Seleccionar(m.cboRegion, "Región X")
@@ -403,32 +358,32 @@ Public Class GeografiaTests
 
     <Fact>
     Public Sub CamposFaltantesNoSeGraban()
-        Dim p = Abrir(Of MantPais)("MantPais")
+        Dim p = Abrir(Of MantPais)()
         p.txtCodigo.Text = "QC"
         Salir(p.txtCodigo)
         Assert.Equal({"- Debe ingresar la Descripción del País" & vbCrLf}, Mensajes(Sub() p.Grabar.PerformClick()))
         Assert.Equal("QC", p.txtCodigo.Text)
         p.Cancelar.PerformClick() : p.Close()
-        Dim r = Abrir(Of MantRegiones)("MantRegiones")
+        Dim r = Abrir(Of MantRegiones)()
         r.txtCodigo.Text = "63"
         Salir(r.txtCodigo)
         r.txtNombre.Text = "Sin descripción"
         Assert.Equal({"- Debe ingresar la Descripción de la Región" & vbCrLf & "- Debe ingresar la Capital de la Región" & vbCrLf}, Mensajes(Sub() r.Grabar.PerformClick()))
         r.Cancelar.PerformClick() : r.Close()
-        Dim v = Abrir(Of MantProvincias)("MantProvincias")
+        Dim v = Abrir(Of MantProvincias)()
         Seleccionar(v.cboRegion, "Región X")
         v.TxtCodigoProvincia.Text = "63"
         Salir(v.TxtCodigoProvincia)
         v.TxtDescripcion.Text = "Sin capital"
         Assert.Equal({"- Debe ingresar la Capital de la Provincia" & vbCrLf}, Mensajes(Sub() v.Grabar.PerformClick()))
         v.Cancelar.PerformClick() : v.Close()
-        Dim c = Abrir(Of MantCiudad)("MantCiudad")
+        Dim c = Abrir(Of MantCiudad)()
         Seleccionar(c.cboPais, "Perú")
         c.TxtCodigo.Text = "63"
         Salir(c.TxtCodigo)
         Assert.Single(Mensajes(Sub() c.Grabar.PerformClick()))
         c.Cancelar.PerformClick() : c.Close()
-        Dim m = Abrir(Of MantComunas)("MantComunas")
+        Dim m = Abrir(Of MantComunas)()
         Seleccionar(m.cboRegion, "Región X")
         Seleccionar(m.cboProvincia, "Osorno")
         m.txtCodigo.Text = "63"
@@ -443,7 +398,7 @@ Public Class GeografiaTests
     Public Sub EliminarLoQueNoEstaOLoQueTieneDependientes()
         Dim p As New clsAdmin.Paises With {.strConexion = str_Conexion, .IDPais = "QD", .Descripcion = "Desaparecida"}
         p.Grabar()
-        Dim f = Abrir(Of MantPais)("MantPais")
+        Dim f = Abrir(Of MantPais)()
         f.txtCodigo.Text = "QD"
         Salir(f.txtCodigo)
         p.Eliminar()

@@ -1,10 +1,7 @@
 Imports System.Globalization
-Imports System.Reflection
-Imports SelvaTec
 
-''' <summary>What the AlmeRio tests share: the forms opened from SelvaTec's menu (AlmeRio.DLL),
-''' a user's click on a grid check box or a dialog, the test records, and the Chilean culture
-''' that AlmeRio's dates (dd/MM/yyyy) and month names are written for.</summary>
+''' <summary>What the AlmeRio tests share: a user's click on a grid check box, the test records,
+''' and the Chilean culture that AlmeRio's dates (dd/MM/yyyy) and month names are written for.</summary>
 Public MustInherit Class PruebaLeche
     Implements IDisposable
 
@@ -19,32 +16,11 @@ Public MustInherit Class PruebaLeche
         Threading.Thread.CurrentThread.CurrentCulture = _cultura
     End Sub
 
-    ''' <summary>Logs in (ADMIN) when the main menu is not open, chooses AlmeRio and clicks the
-    ''' menu option that opens the form named url; returns the form.</summary>
-    Protected Shared Function Abrir(ByVal url As String) As Form
-        Dim Menu As MenuPrincipal = MenuIngresado()
-        For i As Integer = 0 To Menu.grdSistema.Rows.Count - 1
-            If CStr(Menu.grdSistema.Item(2, i).Value) = "AlmeRio" Then Menu.cboSistemas.SelectedIndex = i
-        Next
-        Menu.Llenar_Arbol()
-        Dim Opcion As ToolStripMenuItem = Nothing
-        Dim Buscar As Action(Of ToolStripItemCollection) = Nothing
-        Buscar = Sub(Items)
-                     For Each Item As ToolStripMenuItem In Items.OfType(Of ToolStripMenuItem)()
-                         If Item.Name = url Then Opcion = Item
-                         Buscar(Item.DropDownItems)
-                     Next
-                 End Sub
-        Buscar(Menu.m_admin.Items)
-        Assert.Empty(Mensajes(Sub() Opcion.PerformClick()))
-        Return Menu.MdiChildren.Last(Function(f) f.Name = url)
-    End Function
-
     ''' <summary>A user's click on a check box cell: Mono's grid toggles the cell and raises
     ''' CellContentClick, as it does for the mouse.</summary>
     Protected Shared Sub Marcar(ByVal Grilla As DataGridView, ByVal Columna As String, ByVal Fila As Integer)
         Grilla.CurrentCell = Grilla.Rows(Fila).Cells(Columna)
-        Grilla.GetType().GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grilla, {New DataGridViewCellEventArgs(Grilla.Columns(Columna).Index, Fila)})
+        Evento(Grilla, "OnCellContentClick", New DataGridViewCellEventArgs(Grilla.Columns(Columna).Index, Fila))
     End Sub
 
     ''' <summary>Closes a form. Mono validates every field on closing: a period field that already
@@ -53,25 +29,6 @@ Public MustInherit Class PruebaLeche
         Mensajes(Sub() Formulario.Close())
         If Not Formulario.IsDisposed Then Mensajes(Sub() Formulario.Close())
         Assert.True(Formulario.IsDisposed)
-    End Sub
-
-    ''' <summary>The user leaves a field: its Validating handler runs (answered messages returned).</summary>
-    Protected Shared Function Salir(ByVal Campo As Control) As List(Of String)
-        Return Mensajes(Sub() GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Campo, {New ComponentModel.CancelEventArgs}))
-    End Function
-
-    ''' <summary>Runs accion on the dialog of type T as soon as it is shown (modal dialogs block
-    ''' the caller until closed).</summary>
-    Protected Shared Sub EnDialogo(Of T As Form)(ByVal accion As Action(Of T))
-        Dim Reloj As New Timer With {.Interval = 100}
-        AddHandler Reloj.Tick, Sub()
-                                   Dim Dialogo As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                                   If Dialogo Is Nothing Then Exit Sub
-                                   Reloj.Stop()
-                                   Reloj.Dispose()
-                                   accion(Dialogo)
-                               End Sub
-        Reloj.Start()
     End Sub
 
     ''' <summary>A cooperado of the test's own (code 11xxxx, settled, with mail); returns PROD_ID.</summary>

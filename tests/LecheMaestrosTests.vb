@@ -1,20 +1,9 @@
-Imports System.ComponentModel
 Imports System.Globalization
-Imports System.Reflection
 Imports System.Threading
 
-''' <summary>What the milk-collection tests share: leaving a field, a modal dialog answered from the
-''' test, a grid cell edited as the user ends its edit.</summary>
+''' <summary>What the milk-collection tests share: a modal dialog answered from the test, a grid
+''' cell edited as the user ends its edit.</summary>
 Friend Module AyudasLeche
-    Private Sub Invocar(ByVal Control As Control, ByVal Metodo As String, ByVal e As EventArgs)
-        Control.GetType().GetMethod(Metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Control, {e})
-    End Sub
-
-    ''' <summary>Leaves a field (its Validating); returns the messages shown.</summary>
-    Function Salir(ByVal Campo As Control) As List(Of String)
-        Return Mensajes(Sub() Invocar(Campo, "OnValidating", New CancelEventArgs))
-    End Function
-
     ''' <summary>Runs accion, which shows a modal dialog, and hands the dialog to enDialogo.</summary>
     Function ConDialogo(ByVal accion As Action, ByVal enDialogo As Action(Of Form), Optional ByVal boton As String = "") As List(Of String)
         Dim Reloj As New System.Windows.Forms.Timer With {.Interval = 100}
@@ -37,13 +26,13 @@ Friend Module AyudasLeche
     Sub Elegir(ByVal Dialogo As Form, ByVal Codigo As String)
         Dim Grilla As DataGridView = Dialogo.Controls.Find("grdBuscar", True)(0)
         Grilla.CurrentCell = Grilla.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = Codigo).Cells(1)
-        Invocar(Grilla, "OnDoubleClick", EventArgs.Empty)
+        Evento(Grilla, "OnDoubleClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>A cell the user edits: its new value, then the grid's CellEndEdit.</summary>
     Function Editar(ByVal Grilla As DataGridView, ByVal Fila As Integer, ByVal Columna As String, ByVal Valor As Object) As List(Of String)
         Grilla.Rows(Fila).Cells(Columna).Value = Valor
-        Return Mensajes(Sub() Invocar(Grilla, "OnCellEndEdit", New DataGridViewCellEventArgs(Grilla.Columns(Columna).Index, Fila)))
+        Return Mensajes(Sub() Evento(Grilla, "OnCellEndEdit", New DataGridViewCellEventArgs(Grilla.Columns(Columna).Index, Fila)))
     End Function
 
     ''' <summary>One value of the test database.</summary>

@@ -30,15 +30,15 @@ Public Class LiquidacionTests
         ' The first invoice in two monthly instalments, the first one due before the cut-off.
         f.tabControl.SelectedTab = f.tabFacturas
         Marcar(f.dgvFacturas, "Seleccion", 0)
-        EnDialogo(Of AlmeRio.Cuotas)(Sub(q)
-                                         q.chkIgualesTot.Checked = True
-                                         q.txtCuotasTot.Text = "2"
-                                         q.chkMensualTot.Checked = True
-                                         q.dtpVencimientoTot.Value = Hoy.AddDays(-5)
-                                         q.btnCalcularTot.PerformClick()
-                                         q.Grabar.PerformClick()
-                                     End Sub)
-        Assert.Equal({"Datos Grabados"}, Mensajes(Sub() f.cmdCuotas.PerformClick()))
+        Assert.Equal({"Datos Grabados"}, Mensajes(Sub() Dialogo(Of AlmeRio.Cuotas)(Sub() f.cmdCuotas.PerformClick(),
+                                                                              Sub(q)
+                                                                                  q.chkIgualesTot.Checked = True
+                                                                                  q.txtCuotasTot.Text = "2"
+                                                                                  q.chkMensualTot.Checked = True
+                                                                                  q.dtpVencimientoTot.Value = Hoy.AddDays(-5)
+                                                                                  q.btnCalcularTot.PerformClick()
+                                                                                  q.Grabar.PerformClick()
+                                                                              End Sub)))
         ' The note is extended and left out of this settlement.
         Marcar(f.dgvFacturas, "Seleccion", 2)
         f.cmdProrroga.PerformClick()

@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
 Imports SelvaTec
 
 ''' <summary>Users, profiles, permissions, password, company report and search windows, each opened from
@@ -11,13 +10,6 @@ Public Class SeguridadTests
 
 #Region "Como lo usa un usuario"
     ' Mensajes answers each message box with its first button: Yes to a question, OK to a notice.
-    Private Shared Function Entrar(ByVal usuario As String, ByVal clave As String) As List(Of String)
-        Dim Acceso As New ControlAcceso
-        Acceso.txtUsuario.Text = usuario
-        Acceso.txtPassword.Text = clave
-        Return Mensajes(Sub() Pulsar(Acceso.cmdAceptar))
-    End Function
-
     Private Shared Function Ingresar(ByVal usuario As String, ByVal clave As String) As MenuPrincipal
         Assert.Empty(Entrar(usuario, clave))
         Return SelvaTec.My.MyProject.Forms.MenuPrincipal
@@ -34,24 +26,6 @@ Public Class SeguridadTests
         Salir(Ingresar("admin", "admin"))
     End Sub
 
-    ''' <summary>Raises a control's protected On... event method, as the user's action does.</summary>
-    Private Shared Sub Evento(ByVal c As Object, ByVal metodo As String, ByVal e As EventArgs)
-        Dim t As Type = c.GetType()
-        While t.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) Is Nothing
-            t = t.BaseType
-        End While
-        t.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(c, {e})
-    End Sub
-
-    Private Shared Function Item(ByVal items As ToolStripItemCollection, ByVal nombre As String) As ToolStripMenuItem
-        For Each m As ToolStripMenuItem In items.OfType(Of ToolStripMenuItem)()
-            If m.Name = nombre Then Return m
-            Dim h As ToolStripMenuItem = Item(m.DropDownItems, nombre)
-            If h IsNot Nothing Then Return h
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>Clicks SelvaTec in the systems list: its menu takes the menu bar.</summary>
     Private Shared Sub ElegirSelvaTec(ByVal Menu As MenuPrincipal)
         For i As Integer = 0 To Menu.grdSistema.Rows.Count - 1
@@ -60,36 +34,6 @@ Public Class SeguridadTests
                 Evento(Menu.grdSistema, "OnCellClick", New DataGridViewCellEventArgs(1, i))
             End If
         Next
-    End Sub
-
-    ''' <summary>Clicks the menu item of the form.</summary>
-    Private Shared Function Abrir(Of T As Form)(ByVal Menu As MenuPrincipal) As T
-        ElegirSelvaTec(Menu)
-        Dim opcion As ToolStripMenuItem = Item(Menu.m_admin.Items, GetType(T).Name)
-        Assert.NotNull(opcion)
-        Assert.Empty(Mensajes(Sub() opcion.PerformClick()))
-        Return Menu.MdiChildren.OfType(Of T)().Last()
-    End Function
-
-    ''' <summary>Runs accion, which shows a T as a dialog, and uses the dialog with manejar.</summary>
-    Private Shared Sub Dialogo(Of T As Form)(ByVal accion As Action, ByVal manejar As Action(Of T))
-        Dim usado As Boolean = False
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                   If f Is Nothing Then Exit Sub
-                                   reloj.Stop()
-                                   usado = True
-                                   manejar(f)
-                                   If f.Visible Then f.Close()
-                               End Sub
-        reloj.Start()
-        Try
-            accion()
-        Finally
-            reloj.Dispose()
-        End Try
-        Assert.True(usado)
     End Sub
 
     ''' <summary>Double-clicks the row whose first cell is valor.</summary>
@@ -112,7 +56,7 @@ Public Class SeguridadTests
 
     ''' <summary>A user of the company's first branch, saved from MantUsuario.</summary>
     Private Shared Sub CrearUsuario(ByVal Menu As MenuPrincipal, ByVal codigo As String, ByVal clave As String, ByVal perfil As Integer, Optional ByVal acceso As Boolean = True)
-        Dim F As MantUsuario = Abrir(Of MantUsuario)(Menu)
+        Dim F As MantUsuario = Abrir(Of MantUsuario)()
         F.txtCodigo.Text = codigo
         Assert.Empty(Mensajes(Sub() Validar(F.txtCodigo)))
         F.txtRUT.Text = "12345678-5"
@@ -134,7 +78,7 @@ Public Class SeguridadTests
     End Sub
 
     Private Shared Sub CrearPerfil(ByVal Menu As MenuPrincipal, ByVal codigo As Integer, ByVal descripcion As String)
-        Dim F As MantPerfil = Abrir(Of MantPerfil)(Menu)
+        Dim F As MantPerfil = Abrir(Of MantPerfil)()
         F.txtCodigo.Text = CStr(codigo)
         Assert.Empty(Mensajes(Sub() Validar(F.txtCodigo)))
         F.txtDescripcion.Text = descripcion
@@ -171,7 +115,7 @@ Public Class SeguridadTests
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
         CrearUsuario(Menu, "t8buscar", "clave8", 1)
         Dim clave As Object = Consulta("SELECT USER_PASSWORD FROM USUARIO WHERE USER_CUENTA = ?", "t8buscar").Rows(0)(0)
-        Dim F As MantUsuario = Abrir(Of MantUsuario)(Menu)
+        Dim F As MantUsuario = Abrir(Of MantUsuario)()
         Dialogo(Of BUsuario)(Sub() F.Buscar.PerformClick(), Sub(B)
                                                                 B.txtBuscar.Text = "t8busc"
                                                                 B.btnBuscar.PerformClick()
@@ -202,7 +146,7 @@ Public Class SeguridadTests
     <Fact>
     Public Sub UsuarioMalIngresado()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
-        Dim F As MantUsuario = Abrir(Of MantUsuario)(Menu)
+        Dim F As MantUsuario = Abrir(Of MantUsuario)()
         F.txtCodigo.Text = "t8errores"
         Validar(F.txtCodigo)
         Assert.False(F.Eliminar.Enabled)
@@ -228,7 +172,7 @@ Public Class SeguridadTests
     <Fact>
     Public Sub PerfilSeGrabaBuscaYElimina()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
-        Dim F As MantPerfil = Abrir(Of MantPerfil)(Menu)
+        Dim F As MantPerfil = Abrir(Of MantPerfil)()
         F.txtCodigo.Text = "61"
         Validar(F.txtCodigo)
         Assert.False(F.Eliminar.Enabled)
@@ -258,7 +202,7 @@ Public Class SeguridadTests
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
         CrearPerfil(Menu, 62, "T8 En uso")
         CrearUsuario(Menu, "t8perfil", "clave8", 62)
-        Dim F As MantPerfil = Abrir(Of MantPerfil)(Menu)
+        Dim F As MantPerfil = Abrir(Of MantPerfil)()
         F.txtCodigo.Text = "99"
         Assert.Equal({"- Debe ingresar el Código del Perfil (numerico de dos digitos enteros entr 1 y 98 inclusive)." & vbCrLf},
                      Mensajes(Sub() Validar(F.txtCodigo)))
@@ -276,7 +220,7 @@ Public Class SeguridadTests
     Public Sub OpcionesDelPerfilSonElMenuDelUsuario()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
         CrearPerfil(Menu, 63, "T8 Consulta")
-        Dim F As MantPerfOpciones = Abrir(Of MantPerfOpciones)(Menu)
+        Dim F As MantPerfOpciones = Abrir(Of MantPerfOpciones)()
         F.cboPerfil.SelectedValue = 63
         Escoger(F.cboSistema, "SelvaTec")
         Assert.Equal(15, F.grdOpciones.Rows.Count)
@@ -294,13 +238,13 @@ Public Class SeguridadTests
         Assert.Equal(1, Menu.grdSistema.Rows.Count)
         Assert.Equal({"Seguridad"}, Textos(Menu.m_admin.Items))
         Assert.Equal({"Perfiles", "Usuarios", "Opciones por Perfil", "Opciones por Usuario"}, Textos(CType(Menu.m_admin.Items(0), ToolStripMenuItem).DropDownItems))
-        Dim P As MantPerfil = Abrir(Of MantPerfil)(Menu)
+        Dim P As MantPerfil = Abrir(Of MantPerfil)()
         Assert.True(P.Buscar.Visible)
         Assert.False(P.Grabar.Visible Or P.Eliminar.Visible)
         Salir(Menu)
 
         Menu = Ingresar("admin", "admin")
-        F = Abrir(Of MantPerfOpciones)(Menu)
+        F = Abrir(Of MantPerfOpciones)()
         F.cboPerfil.SelectedValue = 63
         Escoger(F.cboSistema, "SelvaTec")
         Assert.Equal({"¿Seguro que desea eliminar los permisos de este Perfil?"}, Mensajes(Sub() F.Eliminar.PerformClick()))
@@ -312,7 +256,7 @@ Public Class SeguridadTests
     Public Sub OpcionesDelUsuarioSobreLasDelPerfil()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
         CrearUsuario(Menu, "t8propio", "clave8", 1)
-        Dim F As MantUsuarioOpciones = Abrir(Of MantUsuarioOpciones)(Menu)
+        Dim F As MantUsuarioOpciones = Abrir(Of MantUsuarioOpciones)()
         F.txtUsuario.Text = "t8nadie"
         Assert.Equal({"Usuario NO existe, vuelva a intentarlo."}, Mensajes(Sub() Validar(F.txtUsuario)))
         F.txtUsuario.Text = "t8propio"
@@ -330,14 +274,14 @@ Public Class SeguridadTests
         Menu = Ingresar("t8propio", "clave8")
         ElegirSelvaTec(Menu)
         Assert.Equal({"Tablas Generales", "Seguridad", "Empresas"}, Textos(Menu.m_admin.Items))
-        Dim P As MantPerfil = Abrir(Of MantPerfil)(Menu)
+        Dim P As MantPerfil = Abrir(Of MantPerfil)()
         Assert.True(P.Buscar.Visible)
         Assert.False(P.Grabar.Visible)
-        Assert.True(Abrir(Of MantUsuario)(Menu).Grabar.Visible)
+        Assert.True(Abrir(Of MantUsuario)().Grabar.Visible)
         Salir(Menu)
 
         Menu = Ingresar("admin", "admin")
-        F = Abrir(Of MantUsuarioOpciones)(Menu)
+        F = Abrir(Of MantUsuarioOpciones)()
         F.txtUsuario.Text = "t8propio"
         Validar(F.txtUsuario)
         Escoger(F.cboSistema, "SelvaTec")
@@ -384,7 +328,7 @@ Public Class SeguridadTests
     <Fact>
     Public Sub InformeDeEmpresas()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
-        Dim F As selEmpresas = Abrir(Of selEmpresas)(Menu)
+        Dim F As selEmpresas = Abrir(Of selEmpresas)()
         Dim Informe = Function() As infEmpresas
                           Assert.Empty(Mensajes(Sub() F.Imprimir.PerformClick()))
                           Dim Visor As VisorReporte = Menu.MdiChildren.OfType(Of VisorReporte)().Last()
@@ -414,8 +358,8 @@ Public Class SeguridadTests
     <Fact>
     Public Sub InformesDeSeguridad()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
-        Dim Informes As New Dictionary(Of Form, String) From {{Abrir(Of MantUsuario)(Menu), "InfUsuarios"}, {Abrir(Of MantPerfil)(Menu), "infPerfil"},
-            {Abrir(Of MantPerfOpciones)(Menu), "infPerfilOpcion"}, {Abrir(Of MantUsuarioOpciones)(Menu), "infUsuarioOpcion"}}
+        Dim Informes As New Dictionary(Of Form, String) From {{Abrir(Of MantUsuario)(), "InfUsuarios"}, {Abrir(Of MantPerfil)(), "infPerfil"},
+            {Abrir(Of MantPerfOpciones)(), "infPerfilOpcion"}, {Abrir(Of MantUsuarioOpciones)(), "infUsuarioOpcion"}}
         For Each F As Form In Informes.Keys
             Dim Imprimir As ToolStripItem = CType(F.Controls("pnlBotonera").Controls("Botonera"), ToolStrip).Items("Imprimir")
             Assert.Empty(Mensajes(Sub() Imprimir.PerformClick()))
@@ -429,14 +373,14 @@ Public Class SeguridadTests
     <Fact>
     Public Sub BusquedaDeEmpresasYDeSistemas()
         Dim Menu As MenuPrincipal = Ingresar("admin", "admin")
-        Dim E As BEmpresas = Abrir(Of BEmpresas)(Menu)
+        Dim E As BEmpresas = Abrir(Of BEmpresas)()
         E.txtBuscar.Text = "del Sur"
         E.btnBuscar.PerformClick()
         Elegir(E.grdBuscar, "76123456-0")
         Assert.Equal("76123456-0", strRetorno)
         Assert.True(E.IsDisposed)
 
-        Dim S As BSistema = Abrir(Of BSistema)(Menu)
+        Dim S As BSistema = Abrir(Of BSistema)()
         S.txtBuscar.Text = "Leche"
         S.btnBuscar.PerformClick()
         Assert.Equal(1, S.grdBuscar.Rows.Count)
