@@ -233,8 +233,8 @@ Public Class AdminLibreriaTests
         Dim S As New Sucursal With {.strConexion = Conexion}
         S.Llenar_cboSucursal(cbo, "76123456-0")
         Assert.Equal({"0=-- vacio --", "1=Casa Matriz"}, Items(cbo))
+        ' The same object fills the next list: each filler lists the rows once.
         cbo = New DropDownList
-        S = New Sucursal With {.strConexion = Conexion}
         S.Llenar_cboWeb(cbo, "admin", "76123456-0", False)
         Assert.Equal({"1=Casa Matriz"}, Items(cbo))
         cbo = New DropDownList

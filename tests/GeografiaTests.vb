@@ -59,9 +59,13 @@ Public Class GeografiaTests
     <Fact>
     Public Sub Pais_GrabaNuevoBuscaPorCodigoCambiaYCancela()
         Dim f = Abrir(Of MantPais)()
+        f.txtCodigo.Text = "AR"
+        Salir(f.txtCodigo)
+        f.Cancelar.PerformClick()
         f.txtCodigo.Text = "QA"
         Assert.Empty(Salir(f.txtCodigo))
-        Assert.Equal("", f.txtDescripcion.Text)
+        ' A code not found clears the customs code of the country looked up before, as it does the description.
+        Assert.Equal({"", "0"}, {f.txtDescripcion.Text, f.txtCodAduana.Text})
         Assert.False(f.Eliminar.Enabled)
         f.txtDescripcion.Text = "Qatarlandia"
         f.txtCodAduana.Text = "321"

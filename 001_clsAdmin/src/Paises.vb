@@ -137,8 +137,7 @@ Public Class Paises
             daDataAdapter.SelectCommand.Parameters.Add("@IdPais", OleDbType.VarChar).Value = _IDPais
             daDataAdapter.Fill(dsDataset)
 
-            ' Only the first row is read. When no row is found, the description is emptied and
-            ' _CodAduana keeps its previous value.
+            ' Only the first row is read. When no row is found, the description and customs code are emptied.
             If dsDataset.Tables(0).Rows.Count > 0 Then
                 ' CStr and CInt throw on DBNull. The catch turns that into msgError.
                 _Descripcion = CStr(dsDataset.Tables(0).Rows(0)("PAIS_DESCRIPCION"))
@@ -146,6 +145,7 @@ Public Class Paises
                 _Existe = True
             Else
                 _Descripcion = ""
+                _CodAduana = 0
                 _Existe = False
             End If
 

@@ -262,6 +262,7 @@ Public Class Sucursal
     ''' Try, so a failure to open reaches the caller instead of msgError.
     ''' </summary>
     Sub Llenar_cboWeb(ByVal cbo As DropDownList, ByVal Usuario As String, ByVal Empresa As String, ByVal Vacio As Boolean)
+        dsSucursal.Clear()
         Dim cnn As New Conexion
         cnn.Str_Conexion = _strConexion
         _Conn = cnn.AbrirConexion

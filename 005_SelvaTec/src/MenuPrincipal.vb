@@ -234,7 +234,7 @@ Public Class MenuPrincipal
         menuLateral.Nodes.Clear()
         menuLateral.ImageList = ImageList1
         Dim PadreArbol As New TreeNode
-        PadreArbol.Text = (grdSistema.CurrentRow.Cells(1).Value)
+        PadreArbol.Text = (grdSistema.Item(1, cboSistemas.SelectedIndex).Value)
         ' This Tag has no "|". The node-click handler sees a single field and ignores the root.
         PadreArbol.Tag = "0000000000"
         For Each row As DataRow In dsSistemas.Tables.Item(1).Rows
