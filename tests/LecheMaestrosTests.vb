@@ -302,20 +302,22 @@ Public Class LecheMaestrosTests
 
     <Fact>
     Public Sub PeriodosGrabaCambiaCierraYElimina()
+        ' A new object saves and closes with no lookup before.
         Dim Periodo As New clsLeche.ControlPeriodo With {.strConexion = Conexion()}
-        Periodo.Buscar("2031-07", 1, 0)
-        Assert.False(Periodo.Existe)
         Periodo.DTO.COPE_ID = 0 : Periodo.DTO.COPE_PERIODO = "2031-07" : Periodo.DTO.COPE_NROQUINCENA = 1 : Periodo.DTO.COPE_FECHA = "01/07/2031" : Periodo.DTO.COPE_ESTADO = 0
         Periodo.Grabar()
         Dim Folio As Decimal = Periodo.DTO.COPE_ID
         Assert.Equal("2031-07|1|2031-07-01|0", Valor("SELECT CONCAT_WS('|', COPE_PERIODO, COPE_NROQUINCENA, DATE(COPE_FECHA), COPE_ESTADO) FROM CONTROL_PERIODOS WHERE COPE_ID = ?", Folio))
 
+        Periodo.Buscar("2031-07", 2, 0)
+        Assert.False(Periodo.Existe)
         Periodo.Buscar("", 0, CInt(Folio))
         Assert.Equal("2031-07", Periodo.DTO.COPE_PERIODO)
         Periodo.DTO.COPE_NROQUINCENA = 2
         Periodo.Grabar()
         Assert.Equal(Folio, Periodo.DTO.COPE_ID)
-        Periodo.cerrar()
+        Dim Cierre As New clsLeche.ControlPeriodo With {.strConexion = Conexion(), .DTO = Periodo.DTO}
+        Cierre.cerrar()
         Assert.Equal("2|1", Valor("SELECT CONCAT_WS('|', COPE_NROQUINCENA, COPE_ESTADO) FROM CONTROL_PERIODOS WHERE COPE_ID = ?", Folio))
         Periodo.Eliminar()
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CONTROL_PERIODOS WHERE COPE_ID = ?", Folio))

@@ -11,7 +11,6 @@ Public Class LecheProduccionTests
     ''' <summary>An open period made with clsLeche.ControlPeriodo (before the seed's active one).</summary>
     Private Function NuevoPeriodo(ByVal Periodo As String, ByVal Quincena As Integer) As clsLeche.ControlPeriodo
         Dim Control As New clsLeche.ControlPeriodo With {.strConexion = Conexion()}
-        Control.Buscar(Periodo, Quincena, 0)
         Control.DTO.COPE_ID = 0 : Control.DTO.COPE_PERIODO = Periodo : Control.DTO.COPE_NROQUINCENA = Quincena
         Control.DTO.COPE_FECHA = "01/" & Periodo.Substring(5, 2) & "/" & Periodo.Substring(0, 4) : Control.DTO.COPE_ESTADO = 0
         Control.Grabar()
@@ -110,7 +109,7 @@ Public Class LecheProduccionTests
                                           Manual.txtCooperado.Text = Cooperado
                                           Leido.AddRange(Salir(Manual.txtPlanta).Concat(Salir(Manual.txtCooperado)))
                                           Manual.btnBuscar.PerformClick()
-                                          Manual.dgvManualIngreso.Rows.Add()
+                                          If Manual.dgvManualIngreso.Rows.Count = 1 Then Manual.dgvManualIngreso.Rows.Add()
                                           If Valores.Length = 0 Then Exit Sub
                                           For i As Integer = 0 To Valores.Length - 1 Step 2
                                               Leido.AddRange(Editar(Manual.dgvManualIngreso, 0, Valores(i), Valores(i + 1)))
@@ -134,12 +133,20 @@ Public Class LecheProduccionTests
         Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
         Assert.Equal("102/110004/100.00/30500.00/5795.00/36295.00/-1000.00/35295.00/1", Produccion(Control.DTO.COPE_ID))
 
-        ' A second visit keeps the saved line (the dialog hands its rows back without ManID).
+        ' A second visit keeps the saved line (the dialog hands its rows back with their ManID).
         BuscarFolio(Forma, Control.DTO.COPE_ID)
         Assert.Equal({"1190|1190"}, LineaManual(Forma, "101", "110001", "Lts", "4", "Neto", "1000", "IVA", "190", "Anticipo", "0"))
         Assert.Equal(2, Forma.dgvManual.Rows.Count)
         Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
         Assert.Equal("101/110001/4.00/1000.00/190.00/1190.00/0.00/1190.00/1;102/110004/100.00/30500.00/5795.00/36295.00/-1000.00/35295.00/1", Produccion(Control.DTO.COPE_ID))
+        ' A saved line brought back and changed is replaced under its own id; the other line stays.
+        Dim Linea As String = Valor("SELECT PRO_ID FROM PRODUCCION_LECHE WHERE COPE_ID = ? AND PLAT_ID = 2", Control.DTO.COPE_ID)
+        BuscarFolio(Forma, Control.DTO.COPE_ID)
+        Assert.Equal({"72590|71590"}, LineaManual(Forma, "102", "110004", "Lts", "200", "Neto", "61000", "IVA", "11590", "Anticipo", "-1000"))
+        Assert.Equal(2, Forma.dgvManual.Rows.Count)
+        Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
+        Assert.Equal("101/110001/4.00/1000.00/190.00/1190.00/0.00/1190.00/1;102/110004/200.00/61000.00/11590.00/72590.00/-1000.00/71590.00/1", Produccion(Control.DTO.COPE_ID))
+        Assert.Equal(Linea, Valor("SELECT PRO_ID FROM PRODUCCION_LECHE WHERE COPE_ID = ? AND PLAT_ID = 2", Control.DTO.COPE_ID))
 
         BuscarFolio(Forma, Control.DTO.COPE_ID)
         Assert.Empty(Mensajes(Sub() Forma.Eliminar.PerformClick()))

@@ -122,7 +122,12 @@ Public Class LiquidacionTests
 
         Dim Prod As Integer = Productor(119303, "Prueba Fechas")
         Documento(Prod, 9305, New Date(2026, 1, 2), 10000)
+        Productor(119304, "Prueba Sin Movimiento")
         Dim f As AlmeRio.ConfecLiquidacion = CType(Abrir("ConfecLiquidacion"), AlmeRio.ConfecLiquidacion)
+        ' A producer with no production, pending document or settlement in the fortnight has nothing to settle.
+        f.txtCodCooper.Text = "119304"
+        Assert.Equal({"No existe información para cooperado ingresado."}, Salir(f.txtCodCooper))
+        Assert.False(f.Grabar.Enabled)
         f.txtCodCooper.Text = "119303"
         Assert.Empty(Salir(f.txtCodCooper))
         f.tabControl.SelectedTab = f.tabFacturas

@@ -4,9 +4,8 @@ Imports Conection.Serializar
 Imports System.xml.Serialization
 
 ''' <summary>
-''' Looks up, saves, deletes and closes fortnightly periods held in DTO. Grabar and cerrar reuse
-''' _Conn, which only Buscar and Buscar_Activo assign, so one of those must run first on the same
-''' instance.
+''' Looks up, saves, deletes and closes fortnightly periods held in DTO. Each call opens its own
+''' connection.
 ''' </summary>
 Public Class ControlPeriodo
 
@@ -197,10 +196,11 @@ Public Class ControlPeriodo
 
 
             Dim da As OleDbDataAdapter
-            ' _Conn was closed by the earlier lookup. Fill opens a closed connection itself and
-            ' closes it again when done. If _Conn is Nothing, Fill throws and the Catch wraps it.
+            conexion.Str_Conexion = _strConexion
+            _Conn = conexion.AbrirConexion()
             da = New OleDbDataAdapter("LiqLeche_Actualiza_ControlPeriodo  '" & Replace(strXml, "'", "''") & "'", _Conn)
             da.Fill(dsDataSet)
+            conexion.CerrarConexion(_Conn)
             ' The procedure must return a row with a Folio column, and that value becomes COPE_ID.
             ' With no row, Rows(0) throws, which the Catch wraps.
             DTO.COPE_ID = dsDataSet.Tables(0).Rows(0).Item("Folio")
@@ -247,8 +247,11 @@ Public Class ControlPeriodo
 
 
             Dim da As OleDbDataAdapter
+            conexion.Str_Conexion = _strConexion
+            _Conn = conexion.AbrirConexion()
             da = New OleDbDataAdapter("LiqLeche_Cerrar_ControlPeriodo  '" & Replace(strXml, "'", "''") & "'", _Conn)
             da.Fill(dsDataSet)
+            conexion.CerrarConexion(_Conn)
 
         Catch ex As Exception
 

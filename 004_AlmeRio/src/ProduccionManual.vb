@@ -101,7 +101,7 @@ Public Class ProduccionManual
         dt.Columns.Add("Total")
         dt.Columns.Add("Anticipo")
         dt.Columns.Add("APagar")
-        dt.Columns.Add("ID")
+        dt.Columns.Add("ManID")
     End Sub
     ''CONTROL DE DATOS
     Private Sub btnAgregar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAgregar.Click
@@ -116,7 +116,7 @@ Public Class ProduccionManual
                 If dgvManual.Rows(i).Cells("ManCoperado").Value = txtCooperado.Text And dgvManual.Rows(i).Cells("ManPlanta").Value = txtPlanta.Text Then
                     ' Rows shift down after a removal, so i only advances when a row is kept. The
                     ' loop still runs once per original row, so every row is checked exactly once.
-                    dgvManual.Rows.Remove(dgvManual.Rows(i))
+                    CType(dgvManual.Rows(i).DataBoundItem, DataRowView).Delete()
                 Else
                     i = i + 1
                 End If
@@ -128,8 +128,8 @@ Public Class ProduccionManual
                 ' Count - 2 skips the empty new-row placeholder at the end of the entry grid. If
                 ' only the placeholder is present, nothing is added. The late-bound Rows.Add needs
                 ' dgvManual to be bound to the table handed in through dt, with columns in this
-                ' order.
-                dgvManual.DataSource.Rows.Add(dgvManualIngreso.Rows(j).Cells("Planta").Value, dgvManualIngreso.Rows(j).Cells("Coperado").Value, dgvManualIngreso.Rows(j).Cells("Nombre").Value, dgvManualIngreso.Rows(j).Cells("Rut").Value, dgvManualIngreso.Rows(j).Cells("Precio").Value, dgvManualIngreso.Rows(j).Cells("Lts").Value, dgvManualIngreso.Rows(j).Cells("Neto").Value, dgvManualIngreso.Rows(j).Cells("IVA").Value, dgvManualIngreso.Rows(j).Cells("Total").Value, dgvManualIngreso.Rows(j).Cells("Anticipo").Value, dgvManualIngreso.Rows(j).Cells("APagar").Value, dgvManualIngreso.Rows(j).Cells("ID").Value)
+                ' order. A new line has no id yet and goes in as 0, which Grabar inserts.
+                dgvManual.DataSource.Rows.Add(dgvManualIngreso.Rows(j).Cells("Planta").Value, dgvManualIngreso.Rows(j).Cells("Coperado").Value, dgvManualIngreso.Rows(j).Cells("Nombre").Value, dgvManualIngreso.Rows(j).Cells("Rut").Value, dgvManualIngreso.Rows(j).Cells("Precio").Value, dgvManualIngreso.Rows(j).Cells("Lts").Value, dgvManualIngreso.Rows(j).Cells("Neto").Value, dgvManualIngreso.Rows(j).Cells("IVA").Value, dgvManualIngreso.Rows(j).Cells("Total").Value, dgvManualIngreso.Rows(j).Cells("Anticipo").Value, dgvManualIngreso.Rows(j).Cells("APagar").Value, If(dgvManualIngreso.Rows(j).Cells("ID").Value, 0))
 
             Next j
 
