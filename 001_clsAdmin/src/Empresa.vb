@@ -389,6 +389,8 @@ Public Class Empresa
             _Conn = Con.AbrirConexion
             da = New System.Data.OleDb.OleDbDataAdapter("admi_Buscar_Empresa  " & _
                                                         "@IdEmpresa='" & Replace(_IDEmpresa, "'", "''") & "'", _Conn)
+            dsDataset.Clear()
+            Inicializar_Tabla_Items()
             da.Fill(dsDataset)
             ' Result sets arrive in a fixed order: 0 is the company, 1 its branches, 2 its
             ' systems. Every column read below must be non-null, since a DBNull cannot be assigned
@@ -482,6 +484,7 @@ Public Class Empresa
                 _Mail = ""
                 _FechaCreacion = Nothing
                 _Logo = ""
+                _LogoWEB = ""
                 _Vigente = False
                 _IDPais = ""
                 _IDCiudad = 0
@@ -496,6 +499,7 @@ Public Class Empresa
             ' fillers still read dsDataset after this.
             dsDataset.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             _Error = ex.Message
         End Try
 
@@ -528,6 +532,7 @@ Public Class Empresa
             da.Dispose()
             dsDataset.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             _Error = ex.Message
         End Try
 
@@ -541,7 +546,6 @@ Public Class Empresa
     Private Function Validar_Datos() As Boolean
         _Error = ""
         If _IDEmpresa = "" Then _Error += "- Debe ingresar el Código de la Empresa." & vbCrLf
-        If _IDLegal = "" Then _Error += "- Debe ingresar la Identificación Legal de la Empresa." & vbCrLf
         If _IDLegal = "" Then _Error += "- Debe ingresar la Identificación Legal de la Empresa." & vbCrLf
         If _RazonSocial = "" Then _Error += "- Debe ingresar la Razón Social de la Empresa." & vbCrLf
         If _Direccion = "" Then _Error += "- Debe ingresar la Dirección." & vbCrLf
@@ -740,6 +744,7 @@ Public Class Empresa
 
         da = New System.Data.OleDb.OleDbDataAdapter("admi_Buscar_Empresa_Usuario @IdUsuario='" & Replace(Usuario, "'", "''") & "'", _Conn)
         Try
+            dsDataset.Clear()
             da.Fill(dsDataset)
             cbo.DataSource = dsDataset.Tables(0)
             cbo.DataTextField = "EMPR_RAZON_SOCIAL"
@@ -774,6 +779,7 @@ Public Class Empresa
                                                     Replace(Usuario, "'", "''") & "', @Vigencia='" & _
                                                     Replace(Vigencia, "'", "''") & "'", _Conn)
         Try
+            dsDataset.Clear()
             da.Fill(dsDataset)
             cbo.DataSource = dsDataset.Tables(0)
             cbo.DataTextField = "EMPR_RAZON_SOCIAL"
@@ -847,6 +853,7 @@ Public Class Empresa
                                                         "@Forma='A', " & _
                                                         "@Buscar=''", _Conn)
             da.Fill(ds)
+            Con.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "SUCU_DESCRIPCION"
