@@ -221,6 +221,7 @@ Public Class Login
                     Dim Str_Con As Conection.Conexion = New Conection.Conexion()
                     Dim ComandosSQL As OleDbCommand = New OleDbCommand()
 
+                    Try
                     Str_Con.Str_Conexion = _strConexion
                     ComandosSQL.Connection = Str_Con.AbrirConexion
 
@@ -292,6 +293,11 @@ Public Class Login
 
                     End If
 
+                    Finally
+                        Str_Con.CerrarConexion(ComandosSQL.Connection)
+                        ComandosSQL.Dispose()
+                    End Try
+
                 Else
 
                     _Error = "Acceso Denegado."
@@ -356,8 +362,8 @@ Public Class Login
 
         Finally
 
-            ComandosSQL.Dispose()
             Str_Con.CerrarConexion(ComandosSQL.Connection)
+            ComandosSQL.Dispose()
 
         End Try
     End Function
