@@ -22,6 +22,7 @@ Public Class Menu
     Public Function Buscar_Menu_Usuario(ByVal Sistema As String, ByVal Usuario As String, _
                                         ByVal Empresa As String, ByVal Sucursal As Integer) As DataSet
         Dim Str_Con As Conection.Conexion = New Conection.Conexion()
+        dsMenu = New DataSet
 
         Str_Con.Str_Conexion = _strConexion
         _Conn = Str_Con.AbrirConexion
