@@ -103,6 +103,7 @@ Public Class OpcPerfil
         Me._Conn = Control.AbrirConexion()
         Dim AdapterUsu As New OleDbDataAdapter("admi_Buscar_Opcion_Perfil '" & Replace(Usuario, "'", "''") & "','" & Replace(Sistema, "'", "''") & "','" & Replace(Programa, "'", "''") & "'", Me._Conn)
         Try
+            dsOpcPerfil.Clear()
             AdapterUsu.Fill(dsOpcPerfil)
             If dsOpcPerfil.Tables(0).Rows.Count > 0 Then
                 Me._opcGrabar = dsOpcPerfil.Tables(0).Rows(0)("Grabar")
@@ -194,6 +195,7 @@ Public Class OpcPerfil
         End Try
     End Sub
     Public Sub Eliminar(ByVal idPerfil As Integer, ByVal idSistema As String)
+        Me._Error = ""
         Try
             Dim ogfi As New Conection.Conexion
             ogfi.Execute("admi_Elimina_Perfil_Opciones", "@Id_Perfil=" & idPerfil & ", @ID_Sistema='" & Replace(idSistema, "'", "''") & "'", _strConexion)
