@@ -97,6 +97,7 @@ Public Class OpcUser
         Me._Conn = Control.AbrirConexion()
         Dim AdapterUsu As New OleDbDataAdapter("admi_Buscar_Opcion_Usuario '" & Replace(Usuario, "'", "''") & "','" & Replace(Sistema, "'", "''") & "','" & Replace(Programa, "'", "''") & "'", Me._Conn)
         Try
+            dsOpcUsuario.Clear()
             AdapterUsu.Fill(dsOpcUsuario)
             If dsOpcUsuario.Tables(0).Rows.Count > 0 Then
                 Me._opcGrabar = dsOpcUsuario.Tables(0).Rows(0)("Grabar")
