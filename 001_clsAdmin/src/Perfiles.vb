@@ -140,8 +140,8 @@ Public Class Perfiles
                 _Error = "El Código del Perfil debe ser un campo numerico de dos digitos."
             Else
 
+                Dim cConecction As New Conexion
                 Try
-                    Dim cConecction As New Conexion
                     Dim daDataAdapter As OleDbDataAdapter
 
                     cConecction.Str_Conexion = _strConexion
@@ -149,6 +149,7 @@ Public Class Perfiles
                     ' The ID is appended as integer text. For example, 5 gives
                     ' "admi_Buscar_Perfiles  @IdPerfil=5".
                     daDataAdapter = New OleDbDataAdapter("admi_Buscar_Perfiles  @IdPerfil=" & CStr(_IDPerfil), _Conn)
+                    dsPerfil.Clear()
                     daDataAdapter.Fill(dsPerfil)
 
                     ' Only the first row is read. When no row is found, the description is
@@ -162,13 +163,14 @@ Public Class Perfiles
                         _Vigencia = "N"
                         _Existe = False
                     End If
-                    cConecction.CerrarConexion(_Conn)
 
                     daDataAdapter.Dispose()
                     dsPerfil.Dispose()
 
                 Catch ex As Exception
                     _Error = ex.Message
+                Finally
+                    cConecction.CerrarConexion(_Conn)
                 End Try
             End If
         End If
@@ -176,8 +178,8 @@ Public Class Perfiles
     End Sub
     Public Sub BuscarMasivo()
 
+        Dim cConecction As New Conexion
         Try
-            Dim cConecction As New Conexion
             Dim daDataAdapter As OleDbDataAdapter
 
             cConecction.Str_Conexion = _strConexion
@@ -196,13 +198,14 @@ Public Class Perfiles
             Else
                 _Existe = False
             End If
-            cConecction.CerrarConexion(_Conn)
 
             daDataAdapter.Dispose()
             dsPerfil.Dispose()
 
         Catch ex As Exception
             _Error = ex.Message
+        Finally
+            cConecction.CerrarConexion(_Conn)
         End Try
     End Sub
 
@@ -334,12 +337,14 @@ Public Class Perfiles
             _BOrden = "A"
             _BForma = "A"
             _BBuscarTXT = ""
+            dsPerfil.Clear()
             BuscarMasivo()
             cbo.DataSource = dsPerfil.Tables(0)
             cbo.DataTextField = "PERF_DESCRIPCION"
             cbo.DataValueField = "PERF_ID_PERFIL"
             cbo.DataBind()
-        Catch
+        Catch ex As Exception
+            _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message
         Finally
             ' Runs in Finally, so the placeholder is present even when loading failed. Its
             ' value "0" matches the unset IDPerfil default.
