@@ -132,13 +132,14 @@ Public Class Provincias
             _Error = "El Código de la Provincia debe ser un campo numerico de dos digitos."
             Exit Sub
         End If
+        Dim dc As New Conection.Conexion
         Try
 
-            Dim dc As New Conection.Conexion
             dc.Str_Conexion = _strConexion
             _Conn = dc.AbrirConexion
             Dim DA As New System.Data.OleDb.OleDbDataAdapter("admi_Buscar_Provincias @IdRegion=" & _IDRegion & ", @IdProvincia=" & _IDProvincia, _Conn)
 
+            dsDataSet.Clear()
             DA.Fill(dsDataSet)
 
             If dsDataSet.Tables(0).Rows.Count > 0 Then
@@ -150,12 +151,13 @@ Public Class Provincias
                 _Descripcion = ""
                 _Capital = ""
             End If
-            dc.CerrarConexion(_Conn)
             DA.Dispose()
             dsDataSet.Dispose()
 
         Catch ex As Exception
             _Error = ex.Message
+        Finally
+            dc.CerrarConexion(_Conn)
         End Try
     End Sub
     ''' <summary>
@@ -163,9 +165,9 @@ Public Class Provincias
     ''' BuscarTXT, Capital and IDRegion.
     ''' </summary>
     Public Sub BuscarMasivo()
+        Dim dc As New Conection.Conexion
         Try
 
-            Dim dc As New Conection.Conexion
             dc.Str_Conexion = _strConexion
             _Conn = dc.AbrirConexion
             Dim _strBORDEN As String = _BOrden
@@ -190,12 +192,13 @@ Public Class Provincias
             Else
                 _Existe = False
             End If
-            dc.CerrarConexion(_Conn)
             DA.Dispose()
             dsDataSet.Dispose()
 
         Catch ex As Exception
             _Error = ex.Message
+        Finally
+            dc.CerrarConexion(_Conn)
         End Try
     End Sub
 
@@ -255,8 +258,8 @@ Public Class Provincias
                     Catch ex As Exception
                         _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message()
                     Finally
-                        cmd.Dispose()
                         dc.CerrarConexion(cmd.Connection)
+                        cmd.Dispose()
                     End Try
                 Else
                     _Error = dc.getError
@@ -268,7 +271,7 @@ Public Class Provincias
     End Sub
     Public Sub Eliminar()
         _Error = ""
-        If _IDRegion = 0 Then
+        If _IDProvincia = 0 Then
             _Error = "Debe ingresar código de la Provincia (campo numerico de dos digitos enteros)."
             Exit Sub
         End If
@@ -291,8 +294,8 @@ Public Class Provincias
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message()
         Finally
-            cmd.Dispose()
             dc.CerrarConexion(cmd.Connection)
+            cmd.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -306,6 +309,7 @@ Public Class Provincias
             _BBuscarTXT = ""
             _Nombre = "" : _Capital = ""
             _IDRegion = Region
+            dsDataSet.Clear()
             BuscarMasivo()
             cbo.DataSource = dsDataSet.Tables(0)
             cbo.DataTextField = "PROV_DESCRIPCION"
@@ -355,8 +359,10 @@ Public Class Provincias
         Dim respaldoBBuscarTXT As String
         Dim respaldoBOrden As String
         Dim respaldoBForma As String
+        Dim respaldoCapital As String
         Try
             respaldoBOrden = _BOrden
+            respaldoCapital = _Capital
             respaldoBForma = _BForma
             respaldoBBuscarTXT = _BBuscarTXT
             respaldoIDRegion = _IDRegion
@@ -365,6 +371,7 @@ Public Class Provincias
             _BOrden = "A"
             _BForma = "A"
             _BBuscarTXT = ""
+            _Capital = ""
             ' DataSource must be released first; WinForms does not allow Items to be changed while
             ' a DataSource is bound.
             cbo.DataSource = Nothing
@@ -377,6 +384,7 @@ Public Class Provincias
             _BOrden = respaldoBOrden
             _BForma = respaldoBForma
             _BBuscarTXT = respaldoBBuscarTXT
+            _Capital = respaldoCapital
 
             If dsDataSet.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = dsDataSet.Tables(0)
@@ -402,6 +410,7 @@ Public Class Provincias
             _BOrden = "A"
             _BForma = "A"
             _BBuscarTXT = ""
+            _Capital = ""
             cbo.DataSource = Nothing
             cbo.Items.Clear()
             ds.Clear()
@@ -427,6 +436,8 @@ Public Class Provincias
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message()
+        Finally
+            If dc IsNot Nothing Then dc.CerrarConexion(_Conn)
         End Try
     End Sub
 End Class
