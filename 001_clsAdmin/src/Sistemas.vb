@@ -3,8 +3,8 @@ Imports System.Data.OleDb
 
 Public Class Sistemas
     ''' <summary>
-    ''' Every query method fills this same DataSet. Fill adds rows to the table already there
-    ''' instead of replacing it, so earlier rows on the same instance stay in Tables(0).
+    ''' Every query method fills this same DataSet. Buscar and BuscarMasivo clear it first; the
+    ''' other queries add rows to the table already there, so earlier rows stay in Tables(0).
     ''' </summary>
     Public dsDataset As DataSet = New DataSet
 
@@ -209,6 +209,7 @@ Public Class Sistemas
                 ' Each single quote is doubled so the value stays inside the quoted literal, for
                 ' example O'Hara becomes O''Hara.
                 Dim dad As New OleDbDataAdapter("admi_Buscar_Sistema_M  @IdSistema='" & Replace(_Codigo, "'", "''") & "'", _Conn)
+                dsDataset.Clear()
                 dad.Fill(dsDataset)
                 If dsDataset.Tables(0).Rows.Count > 0 Then
                     ' A NULL column cannot be converted to String or DateTime. The exception lands
@@ -240,6 +241,7 @@ Public Class Sistemas
                 dsDataset.Dispose()
             Catch ex As Exception
                 _Error = ex.Message
+                If _Conn IsNot Nothing Then _Conn.Close()
             End Try
         End If
     End Sub
@@ -251,6 +253,7 @@ Public Class Sistemas
             ' An empty @IdSistema is passed along with the order, form and search text. Existe
             ' only reports whether any row came back.
             Dim dad As New OleDbDataAdapter("admi_Buscar_Sistema_M  @IdSistema='', @Orden='" & Replace(_BOrden, "'", "''") & "', @Forma='" & Replace(_BForma, "'", "''") & "', @Buscar='" & Replace(_BBuscarTXT, "'", "''") & "'", _Conn)
+            dsDataset.Clear()
             dad.Fill(dsDataset)
             If dsDataset.Tables(0).Rows.Count > 0 Then
                 _Existe = True
@@ -262,6 +265,7 @@ Public Class Sistemas
             dsDataset.Dispose()
         Catch ex As Exception
             _Error = ex.Message
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
     ''' <summary>
@@ -355,6 +359,7 @@ Public Class Sistemas
         Return x
     End Function
     Public Sub Eliminar()
+        _Error = ""
         Try
             If _Codigo = "" Then
                 ' The empty-code check throws into the same catch, so this message also carries
@@ -434,6 +439,8 @@ Public Class Sistemas
             ' These are the fixed values set above, so no quote doubling is applied.
             Dim dad As New OleDbDataAdapter("admi_Buscar_Sistema_M  @IdSistema='', @Orden='" & _BOrden & "', @Forma='" & _BForma & "', @Buscar='" & _BBuscarTXT & "'", _Conn)
             dad.Fill(ds)
+            cnx.CerrarConexion(_Conn)
+            dad.Dispose()
             ' With no rows the ComboBox stays unbound and empty.
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
@@ -442,6 +449,7 @@ Public Class Sistemas
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
     Public Sub Llenar_cboSistemaWForms_MasUno(ByRef cbo As System.Windows.Forms.ComboBox, ByRef ds As DataSet, ByVal Codigo As String, ByVal Descripcion As String)
@@ -454,6 +462,8 @@ Public Class Sistemas
             _Conn = cnx.AbrirConexion()
             Dim dad As New OleDbDataAdapter("admi_Buscar_Sistema_M2  @Codigo='" & Replace(Codigo, "'", "''") & "', @Descripcion='" & Replace(Descripcion, "'", "''") & "'", _Conn)
             dad.Fill(ds)
+            cnx.CerrarConexion(_Conn)
+            dad.Dispose()
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "SIST_DESCRIPCION"
@@ -461,6 +471,7 @@ Public Class Sistemas
             End If
         Catch ex As Exception
             _Error = "Error al llenar ComboBox." & vbCrLf & ex.Message
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
     Public Sub Llenar_cboSistemas(ByVal cbo As System.Web.UI.WebControls.DropDownList)
