@@ -15,6 +15,7 @@ Public Class USuarios
     Private _FechaHasta As Date
     Private _Password As String = Nothing
     Private _ConfPWD As String = Nothing
+    Private _PwdHash As String = Nothing
     Private _BOrden As String = "A"
     Private _BForma As String = "A"
     Private _BBuscarTXT As String = ""
@@ -229,14 +230,15 @@ Public Class USuarios
         If _Codigo = "" Then
             _Error = "Debe ingresar el código del Usuario."
         Else
+            Dim strConsulta = New OleDb.OleDbDataAdapter
             Try
                 Dim objMovto As New Conexion
-                Dim strConsulta = New OleDb.OleDbDataAdapter
                 objMovto.Str_Conexion = _strConexion
 
                 _Conn = objMovto.AbrirConexion()
 
                 strConsulta = New OleDb.OleDbDataAdapter("admi_Buscar_Usuario_M  @idUsuario='" & Replace(_Codigo, "'", "''") & "'", _Conn)
+                dsDataset.Clear()
                 strConsulta.Fill(dsDataset)
 
                 'Transforma Filas en Columnas
@@ -253,6 +255,7 @@ Public Class USuarios
                     _FechaHasta = dsDataset.Tables(0).Rows(0).Item("USER_VIGENCIA_HASTA")
                     _Password = dsDataset.Tables(0).Rows(0).Item("USER_PASSWORD")
                     _ConfPWD = dsDataset.Tables(0).Rows(0).Item("USER_PASSWORD")
+                    _PwdHash = _Password
                     _Rut = dsDataset.Tables(0).Rows(0).Item("USER_RUT")
                     _DV = dsDataset.Tables(0).Rows(0).Item("USER_DV")
                     _Existe = True
@@ -277,6 +280,8 @@ Public Class USuarios
 
             Catch ex As Exception
                 _Error = ex.Message
+                If _Conn IsNot Nothing Then _Conn.Close()
+                strConsulta.Dispose()
             End Try
         End If
     End Sub
@@ -290,6 +295,7 @@ Public Class USuarios
             _Conn = objMovto.AbrirConexion()
 
             strConsulta = New OleDb.OleDbDataAdapter("admi_Buscar_Usuario_M  @idUsuario='', @Orden='" & Replace(_BOrden, "'", "''") & "', @Forma='" & Replace(_BForma, "'", "''") & "', @Buscar='" & Replace(_BBuscarTXT, "'", "''") & "', @idPerfil=" & _IDPerfil & ", @idEmpresa='" & Replace(_IDEmpresa, "'", "''") & "', @idSucursal=" & _IDSucursal, _Conn)
+            dsDataset.Clear()
             strConsulta.Fill(dsDataset)
 
             'Transforma Filas en Columnas
@@ -306,6 +312,7 @@ Public Class USuarios
 
         Catch ex As Exception
             _Error = ex.Message
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 
@@ -378,7 +385,7 @@ Public Class USuarios
         nDet.Attributes.Append(Agregar_Atributo("Nombre", _Nombre))
         nDet.Attributes.Append(Agregar_Atributo("ApePat", _ApePat))
         nDet.Attributes.Append(Agregar_Atributo("ApeMat", _ApeMat))
-        nDet.Attributes.Append(Agregar_Atributo("Passwd", IIf(_Password <> "", getMd5Hash(_Password), _Password)))
+        nDet.Attributes.Append(Agregar_Atributo("Passwd", IIf(_Password <> "" AndAlso _Password <> _PwdHash, getMd5Hash(_Password), _Password)))
         nDet.Attributes.Append(Agregar_Atributo("VigDesde", _FechaDesde))
         nDet.Attributes.Append(Agregar_Atributo("VigHasta", _FechaHasta))
         nDet.Attributes.Append(Agregar_Atributo("RUT", _Rut))
@@ -464,6 +471,7 @@ Public Class USuarios
             strConsulta.Dispose()
         Catch ex As Exception
             _Error = ex.Message
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 
