@@ -104,6 +104,7 @@ Public Class ClsMantenedorIndicadores
         Dim dao As New OleDbDataAdapter("admi_Buscar_Indicadores ?", _Conn)
         dao.SelectCommand.Parameters.AddWithValue("@Fecha", If(Fecha, ""))
         Try
+            dsIndicadores.Clear()
             dao.Fill(dsIndicadores)
             If dsIndicadores.Tables(0).Rows.Count > 0 Then
                 _opcGrabar = dsIndicadores.Tables(0).Rows(0)("Grabar")
