@@ -144,6 +144,7 @@ Public Class Cad
 
                 _DTO.MCAD_FECHA_ULTMOD = ""
                 _DTO.USER_CUENTA_ULTMOD = ""
+                _DTO.MCAD_PORCENTAJE = 0
 
                 _Existe = False
             End If
@@ -155,6 +156,8 @@ Public Class Cad
             ' Rethrowing with only the message drops the original exception type and stack trace,
             ' so callers can only inspect the text.
             Throw New Exception(ex.Message)
+        Finally
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
 
     End Sub
@@ -189,6 +192,8 @@ Public Class Cad
 
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 
