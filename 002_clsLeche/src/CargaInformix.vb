@@ -60,6 +60,7 @@ Public Class CargaInformix
 
             Conexion.Str_Conexion = _strConexion
             Conn = Conexion.AbrirConexion()
+            Try
             ' Both bounds are sent as quoted strings with single quotes doubled. A bound left as
             ' Nothing is sent as an empty string, because Replace returns Nothing for it and &
             ' treats Nothing as empty.
@@ -67,6 +68,11 @@ Public Class CargaInformix
             If (Conexion.getError <> "") Then
                 Throw New Exception(Conexion.getError)
             End If
+            Finally
+                If Conn IsNot Nothing Then
+                    Conn.Close()
+                End If
+            End Try
 
 
         Catch ex As Exception
