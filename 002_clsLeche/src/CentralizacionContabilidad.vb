@@ -134,6 +134,7 @@ Public Class CentralizacionContabilidad
             dsDataSet.Dispose()
 
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
 
