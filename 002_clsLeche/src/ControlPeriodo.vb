@@ -130,6 +130,7 @@ Public Class ControlPeriodo
             dsDataSet.Dispose()
 
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
 
@@ -178,6 +179,7 @@ Public Class ControlPeriodo
             dsDataSet.Dispose()
 
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
