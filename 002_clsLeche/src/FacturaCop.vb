@@ -94,10 +94,11 @@ Public Class FacturaCop
     ''' if either of the first two tables has rows.
     ''' </summary>
     Public Sub Buscar(ByVal Planta As Integer, ByVal Coperado As Integer, ByVal Quincena As Integer, ByVal Periodo As String)
+        Dim Conn As New Conexion
+        _Conn = Nothing
         Try
 
             dsDataSet.Clear()
-            Dim Conn As New Conexion
             Conn.Str_Conexion = _strConexion
             _Conn = Conn.AbrirConexion
 
@@ -111,11 +112,12 @@ Public Class FacturaCop
             Else
                 _Existe = False
             End If
-            Conn.CerrarConexion(_Conn)
             dta.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If _Conn IsNot Nothing Then Conn.CerrarConexion(_Conn)
         End Try
     End Sub
 #End Region
