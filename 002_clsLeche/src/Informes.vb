@@ -66,6 +66,7 @@ Public Class Informes
             dta.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
