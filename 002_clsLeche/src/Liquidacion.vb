@@ -164,6 +164,7 @@ Public Class Liquidacion
             Dim Conn As New Conexion
             Conn.Str_Conexion = _strConexion
             _Conn = Conn.AbrirConexion
+            Dim cnBuscar As OleDbConnection = _Conn
 
             ' OleDb binds ? markers by position, not by name, so the AddWithValue calls must stay
             ' in PERIODO, CODCOP order. The fortnight is an Integer and goes into the text
@@ -277,7 +278,7 @@ Public Class Liquidacion
             End If
             ' Disposing a DataSet does not remove its tables, so callers still read dsDataSet
             ' after this.
-            Conn.CerrarConexion(_Conn)
+            Conn.CerrarConexion(cnBuscar)
             dta.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
