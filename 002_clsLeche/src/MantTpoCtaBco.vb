@@ -123,6 +123,8 @@ Public Class MantTpoCtaBco
             ' Only the message is passed on, so callers always get a plain Exception. Existe keeps
             ' its previous value when the call fails.
             Throw New Exception(ex.Message)
+        Finally
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 
@@ -152,6 +154,8 @@ Public Class MantTpoCtaBco
             dsDataSet.Dispose()
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 
@@ -259,8 +263,13 @@ Public Class MantTpoCtaBco
                 cbo.DisplayMember = "TPCB_DECRIPCION"
                 cbo.ValueMember = "TPCB_ID"
             End If
+            '
+            Cnn.CerrarConexion(_Conn)
+            da.Dispose()
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 End Class
