@@ -81,7 +81,7 @@ Public Class Plantas
     End Property
 
     Public Sub Buscar()
-        Dim Cnn As Conection.Conexion
+        Dim Cnn As Conection.Conexion = Nothing
         Dim da As System.Data.OleDb.OleDbDataAdapter
         '---------------------------------------------------------------------------------------
         Try
@@ -136,18 +136,19 @@ Public Class Plantas
                 _Existe = False
             End If
             '
-            Cnn.CerrarConexion(_Conn)
             da.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
             ' Only the message is passed on, so callers always get a plain Exception. Existe keeps
             ' its previous value when the call fails.
             Throw New Exception(ex.Message)
+        Finally
+            If Cnn IsNot Nothing Then Cnn.CerrarConexion(_Conn)
         End Try
     End Sub
 
     Public Sub BuscarMasivo()
-        Dim Cnn As Conection.Conexion
+        Dim Cnn As Conection.Conexion = Nothing
         Dim da As System.Data.OleDb.OleDbDataAdapter
         '----------------------------------------------------------------------------------
         Try
@@ -167,11 +168,12 @@ Public Class Plantas
                 _Existe = False
             End If
             '
-            Cnn.CerrarConexion(_Conn)
             da.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If Cnn IsNot Nothing Then Cnn.CerrarConexion(_Conn)
         End Try
     End Sub
 
@@ -263,7 +265,7 @@ Public Class Plantas
     ''' gets it back filled. Its previous rows are cleared.
     ''' </summary>
     Sub Llenar_chekedLisBoxPlantas(ByRef cbo As System.Windows.Forms.CheckedListBox, ByRef ds As DataSet, Optional ByVal AgregaVacio As Boolean = False)
-        Dim Cnn As Conection.Conexion
+        Dim Cnn As Conection.Conexion = Nothing
         Dim da As System.Data.OleDb.OleDbDataAdapter
         '----------------------------------------------------------------------------------
         Try
@@ -292,6 +294,8 @@ Public Class Plantas
             End If
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If Cnn IsNot Nothing Then Cnn.CerrarConexion(_Conn)
         End Try
     End Sub
 End Class
