@@ -120,6 +120,7 @@ Public Class Produccion
             da.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             ' Only the message is passed on, so callers always get a plain Exception.
             Throw New Exception(ex.Message)
         End Try
@@ -178,6 +179,7 @@ Public Class Produccion
             da.Dispose()
             dsValidar.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
