@@ -176,6 +176,7 @@ Public Class Productores
             tabla.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             ' Callers receive a plain Exception that carries only the message.
             Throw New Exception(ex.Message)
         End Try
@@ -202,6 +203,7 @@ Public Class Productores
             tabla.Dispose()
             dsDataSet2.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
@@ -227,6 +229,7 @@ Public Class Productores
             tabla.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
@@ -329,6 +332,7 @@ Public Class Productores
             tabla.Dispose()
             dsDataSet2.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
@@ -355,6 +359,7 @@ Public Class Productores
             tabla.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             Throw New Exception(ex.Message)
         End Try
     End Sub
