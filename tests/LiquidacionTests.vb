@@ -58,6 +58,8 @@ Public Class LiquidacionTests
         Assert.Empty(Salir(f.txtCodCooper))
         Assert.Equal(Format(238000D, "##,##0.00"), f.txtTotOtrosDoc.Text)
         Assert.Equal(Total, f.txtTotLiquidacion.Text)
+        ' A cargo per litre is worked out again from the litres alone, not added to the stored one: 4.687,5 litres at 1%.
+        Assert.Equal(46.875D, CDec(f.dgvCargos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("MCAD_DESCRIPCIONC").Value) = "Aporte de capital por litro").Cells("LICA_TOTALC").Value))
         Cerrar(f)
         Assert.Equal(1557000D, CDec(Consulta("SELECT LIQ_TOTAL FROM LIQUIDACION WHERE PROD_ID = ?", Prod).Rows(0)(0)))
         Dim Pagos = Consulta("SELECT s.SALD_NUMERO_DOCTO, g.PAGE_MONTO_PAGO, g.PAGE_LIQUIDA, s.SALD_FECHA_PRORROGA FROM SALDO_DOCUMENTOS s JOIN PAGO_DOCUMENTOS g ON g.SALD_ID = s.SALD_ID WHERE s.PROD_ID = ? ORDER BY s.SALD_NUMERO_DOCTO", Prod).Rows

@@ -148,9 +148,9 @@ Public Class ConfecLiquidacion
                     fila.Cells("LICA_TOTALA").Value = fila.Cells("MCAD_VALORA").Value
                 End If
                 If fila.Cells("MCAD_IND_TIPO_CALCULOA").Value = 2 Then
-                    ' Type 2 adds every production row's litres onto the value already in
-                    ' LICA_TOTALA, then takes the percentage. For example, 1,000 + 500 litres at
-                    ' 2% gives 30 when the cell starts at 0.
+                    ' Type 2 sums every production row's litres into LICA_TOTALA, starting from 0,
+                    ' then takes the percentage. For example, 1,000 + 500 litres at 2% gives 30.
+                    fila.Cells("LICA_TOTALA").Value = 0D
                     For Each fila1 As DataGridViewRow In dgvProduccion.Rows
                         fila.Cells("LICA_TOTALA").Value = CType(fila.Cells("LICA_TOTALA").Value, Decimal) + CType(fila1.Cells("Lts").Value, Decimal)
                     Next
@@ -183,6 +183,7 @@ Public Class ConfecLiquidacion
                     fila.Cells("LICA_TOTALC").Value = fila.Cells("MCAD_VALORC").Value
                 End If
                 If fila.Cells("MCAD_IND_TIPO_CALCULOC").Value = 2 Then
+                    fila.Cells("LICA_TOTALC").Value = 0D
                     For Each fila1 As DataGridViewRow In dgvProduccion.Rows
                         fila.Cells("LICA_TOTALC").Value = CType(fila.Cells("LICA_TOTALC").Value, Decimal) + CType(fila1.Cells("Lts").Value, Decimal)
                     Next
@@ -200,6 +201,7 @@ Public Class ConfecLiquidacion
                     fila.Cells("LICA_TOTALC").Value = (CType(fila.Cells("MCAD_VALORC").Value, Decimal) * CType(fila.Cells("MCAD_PORCENTAJEC").Value, Decimal)) / 100
                 End If
             Next
+            calcular_Totales()
 
 
         Catch ex As Exception
@@ -315,6 +317,7 @@ Public Class ConfecLiquidacion
                     End If
                 End If
             Next
+            odialogo.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -400,7 +403,7 @@ Public Class ConfecLiquidacion
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).MCAD_ID = fila.Cells("MCAD_IDC").Value
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).MCAD_IND_TIPO_CALCULO = fila.Cells("MCAD_IND_TIPO_CALCULOC").Value
                 ' The flag is sent as 1 or 0.
-                _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LICA_LIQUIDA = IIf(fila.Cells("LICA_LIQUIDAC").Value = True, 1, 0)
+                _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LICA_LIQUIDA = IIf(Not IsDBNull(fila.Cells("LICA_LIQUIDAC").Value) AndAlso fila.Cells("LICA_LIQUIDAC").Value = True, 1, 0)
                 ' An empty document number is sent as 0.
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LICA_NRO_DOCTO = IIf(fila.Cells("LICA_NRO_DOCTOC").Value.ToString = "", 0, fila.Cells("LICA_NRO_DOCTOC").Value.ToString)
             Next
@@ -417,7 +420,7 @@ Public Class ConfecLiquidacion
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LIQ_ID = _IDLIQUIDACION
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).MCAD_ID = fila.Cells("MCAD_IDA").Value
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).MCAD_IND_TIPO_CALCULO = fila.Cells("MCAD_IND_TIPO_CALCULOA").Value
-                _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LICA_LIQUIDA = IIf(fila.Cells("LICA_LIQUIDAA").Value = True, 1, 0)
+                _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LICA_LIQUIDA = IIf(Not IsDBNull(fila.Cells("LICA_LIQUIDAA").Value) AndAlso fila.Cells("LICA_LIQUIDAA").Value = True, 1, 0)
                 _clsLiquidacion.DTO.CADLIQUIDACION(contador - 1).LICA_NRO_DOCTO = IIf(fila.Cells("LICA_NRO_DOCTOA").Value.ToString = "", 0, fila.Cells("LICA_NRO_DOCTOA").Value.ToString)
 
             Next
@@ -450,7 +453,7 @@ Public Class ConfecLiquidacion
                 End If
 
                 _clsLiquidacion.DTO.SaldoDocumentos(contador1 - 1).SALD_ID = fila.Cells("SALD_ID").Value
-                _clsLiquidacion.DTO.SaldoDocumentos(contador1 - 1).SALD_LIQUIDA = IIf(fila.Cells("SALD_LIQUIDA").Value = True, 1, 0)
+                _clsLiquidacion.DTO.SaldoDocumentos(contador1 - 1).SALD_LIQUIDA = IIf(Not IsDBNull(fila.Cells("SALD_LIQUIDA").Value) AndAlso fila.Cells("SALD_LIQUIDA").Value = True, 1, 0)
                 _clsLiquidacion.DTO.SaldoDocumentos(contador1 - 1).SALD_MONTO = fila.Cells("SALD_MONTO").Value
                 _clsLiquidacion.DTO.SaldoDocumentos(contador1 - 1).SALD_MONTO_PAGO = fila.Cells("SALD_MONTO_PAGO").Value
                 _clsLiquidacion.DTO.SaldoDocumentos(contador1 - 1).SALD_NUMERO_DOCTO = fila.Cells("SALD_NUMERO_DOCTO").Value
