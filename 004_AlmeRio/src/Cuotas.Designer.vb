@@ -831,6 +831,7 @@ Partial Class Cuotas
         '
         'CUDE_IDiva
         '
+        Me.CUDE_IDiva.DataPropertyName = "CUDE_ID"
         Me.CUDE_IDiva.HeaderText = "CUDE_ID"
         Me.CUDE_IDiva.Name = "CUDE_IDiva"
         Me.CUDE_IDiva.Visible = False
@@ -870,6 +871,7 @@ Partial Class Cuotas
         '
         'CUDE_IDneto
         '
+        Me.CUDE_IDneto.DataPropertyName = "CUDE_ID"
         Me.CUDE_IDneto.HeaderText = "CUDE_ID"
         Me.CUDE_IDneto.Name = "CUDE_IDneto"
         Me.CUDE_IDneto.Visible = False
