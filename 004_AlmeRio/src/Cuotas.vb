@@ -325,6 +325,7 @@ Public Class Cuotas
 
             Dim valor_cuota As Decimal = 0
             Dim valor_cuota_aux As Decimal = 0
+            dgvCuotasTot.DataSource = Nothing
             dgvCuotasTot.Rows.Clear()
             Dim fecha_vencimiento As Date = dtpVencimientoTot.Value.Date
             ' The fortnightly series starts 15 days after the first due date and then keeps that
@@ -519,6 +520,7 @@ Public Class Cuotas
 
             Dim valor_cuota As Decimal = 0
             Dim valor_cuota_aux As Decimal = 0
+            dgvCuotasNeto.DataSource = Nothing
             dgvCuotasNeto.Rows.Clear()
             Dim fecha_vencimiento As Date = dtpVencimientoNeto.Value.Date
             Dim fecha_quincena As Date = fecha_vencimiento.AddDays(15)
@@ -658,7 +660,7 @@ Public Class Cuotas
                 Next
                 If Convert.ToDecimal(suma_valor) > Convert.ToDecimal(txtNeto.Text) Then
                     dgvCuotasNeto.Rows(e.RowIndex).Cells("Saldo").Value = Convert.ToDecimal(txtNeto.Text) - Convert.ToDecimal(suma_valor) _
-                                                                        + Convert.ToDecimal(dgvCuotasTot.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+                                                                        + Convert.ToDecimal(dgvCuotasNeto.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                     dgvCuotasNeto.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 0
                     Throw New Exception("El valor de la cuota exede el monto a pagar.")
                 Else
@@ -717,7 +719,7 @@ Public Class Cuotas
                 Next
                 If Convert.ToDecimal(suma_valor) > Convert.ToDecimal(txtIva.Text) Then
                     dgvCuotasIVA.Rows(e.RowIndex).Cells("Saldo").Value = Convert.ToDecimal(txtIva.Text) - Convert.ToDecimal(suma_valor) _
-                                                                        + Convert.ToDecimal(dgvCuotasTot.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+                                                                        + Convert.ToDecimal(dgvCuotasIVA.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                     dgvCuotasIVA.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 0
                     Throw New Exception("El valor de la cuota exede el monto a pagar.")
                 Else
@@ -745,6 +747,7 @@ Public Class Cuotas
 
             Dim valor_cuota As Decimal = 0
             Dim valor_cuota_aux As Decimal = 0
+            dgvCuotasIVA.DataSource = Nothing
             dgvCuotasIVA.Rows.Clear()
             Dim fecha_vencimiento As Date = dtpVencimientoIva.Value.Date
             Dim fecha_quincena As Date = fecha_vencimiento.AddDays(15)
@@ -824,14 +827,14 @@ Public Class Cuotas
                     estado = 1
                 End If
 
-                If chkIva.Checked = True Then
-                    valor_cuota_aux = txtIva.Text
-                End If
                 If chkNeto.Checked = True Then
                     valor_cuota_aux = txtNeto.Text
                 End If
                 If chkTotal.Checked = True Then
                     valor_cuota_aux = txtTotal.Text
+                End If
+                If chkIva.Checked = True Then
+                    valor_cuota_aux = txtIva.Text
                 End If
                 dgvCuotasIVA.Rows.Add(1, Format(fecha_vencimiento, "dd/MM/yyyy"), Format(Convert.ToDecimal(valor_cuota), "##,##0.00") _
                 , Format(Convert.ToDecimal(valor_cuota_aux), "##,##0.00"), estado)
@@ -917,6 +920,7 @@ Public Class Cuotas
 
             Dim cant As Integer
             For Each fila As DataGridViewRow In dgvCuotasIVA.Rows
+                If fila.IsNewRow Then Continue For
                 cant = _clsliquidacion.DTOCuota.Detalle.Length + 1
                 Array.Resize(_clsliquidacion.DTOCuota.Detalle, cant)
 
@@ -939,6 +943,7 @@ Public Class Cuotas
             Next
 
             For Each fila As DataGridViewRow In dgvCuotasNeto.Rows
+                If fila.IsNewRow Then Continue For
                 cant = _clsliquidacion.DTOCuota.Detalle.Length + 1
                 Array.Resize(_clsliquidacion.DTOCuota.Detalle, cant)
                 _clsliquidacion.DTOCuota.Detalle(cant - 1) = New clsLeche.dtoCuotasReg
@@ -955,6 +960,7 @@ Public Class Cuotas
             Next
 
             For Each fila As DataGridViewRow In dgvCuotasTot.Rows
+                If fila.IsNewRow Then Continue For
                 cant = _clsliquidacion.DTOCuota.Detalle.Length + 1
                 Array.Resize(_clsliquidacion.DTOCuota.Detalle, cant)
 
