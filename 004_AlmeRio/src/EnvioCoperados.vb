@@ -27,11 +27,14 @@ Public Class EnvioCoperados
           ' Every member reuses this file. It is closed before Send attaches it.
           Dim strPath As String = config.AppSettings.Settings("EnvioCooperadoPDF").Value
           Dim fs As FileStream = New FileStream(strPath, FileMode.Create)
-          _clsEnvio.GenPDF(bytes, CStr(_clsEnvio.dsCoperados.Tables(0).Rows(i).Item("PROD_RAZON_SOCIAL")), _
-                                                                             Format(Convert.ToDateTime(txtPeriodo.Text), "y"))
-          Dim cant As Integer = bytes.Count
-          fs.Write(bytes, 0, cant)
-          fs.Close()
+          Try
+            _clsEnvio.GenPDF(bytes, CStr(_clsEnvio.dsCoperados.Tables(0).Rows(i).Item("PROD_RAZON_SOCIAL")), _
+                                                                               Format(Convert.ToDateTime(txtPeriodo.Text), "y"))
+            Dim cant As Integer = bytes.Count
+            fs.Write(bytes, 0, cant)
+          Finally
+            fs.Close()
+          End Try
 
           Dim objMail As clsValviria.Send_eMail
           objMail = New clsValviria.Send_eMail
@@ -79,6 +82,7 @@ Public Class EnvioCoperados
   Private Sub txtPeriodo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPeriodo.Validating
     Try
       If txtPeriodo.Text <> "" Then
+        txtPeriodo.Text = txtPeriodo.Text.Replace("-", "")
         If txtPeriodo.Text.Length <> 6 Then Throw New Exception("Formato incorrecto. (yyyyMM)")
         ' Turns 202403 into 2024-03 so IsDate can check it. The field keeps the dashed text, and
         ' btnAceptar relies on it to convert the period.
