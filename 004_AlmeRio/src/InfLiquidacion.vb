@@ -55,6 +55,7 @@ Public Class InfLiquidacion
         Try
             ' An empty period skips validation, so a cleared field can always be left.
             If txtPeriodo.Text <> "" Then
+                txtPeriodo.Text = txtPeriodo.Text.Replace("-", "")
                 If txtPeriodo.Text.Length <> 6 Then
                     Throw New Exception("Formato incorrecto. (yyyyMM)")
                 Else
@@ -89,6 +90,7 @@ Public Class InfLiquidacion
     Private Sub txtHasta_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtHasta.Validating
         Try
             If txtHasta.Text <> "" Then
+                txtHasta.Text = txtHasta.Text.Replace("-", "")
                 If txtHasta.Text.Length <> 6 Then
                     Throw New Exception("Formato incorrecto. (yyyyMM)")
                 Else
