@@ -202,7 +202,7 @@ Public Class MantCad
             ' percentage.
             If chkValorFijo.Checked = True Then
                 _clsCad.DTO.MCAD_IND_TIPO_CALCULO = 1
-                If CDbl(txtValor.Text) = 0 Or txtValor.Text = "" Then
+                If txtValor.Text = "" OrElse CDbl(txtValor.Text) = 0 Then
                     Throw New Exception("Debe ingresar valor.")
                 End If
             ElseIf chkLitrosProd.Checked = True Then
