@@ -88,7 +88,7 @@ Public Class Produccion
                 ConexionStr.Add("Extended Properties", "Excel 12.0;HDR=Yes;")
             Else
                 ConexionStr.Provider = "Microsoft.Jet.OLEDB.4.0"
-                ConexionStr.Add("Extended Properties", "Excel 8.0;HDR=No;")
+                ConexionStr.Add("Extended Properties", "Excel 8.0;HDR=Yes;")
             End If
 
             Using _conexion As New OleDb.OleDbConnection With {.ConnectionString = ConexionStr.ConnectionString}
@@ -450,7 +450,7 @@ Public Class Produccion
             _clsProduccion.Eliminar()
             limpiar_campos()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
