@@ -112,12 +112,15 @@ Public Class DocumentosLecheTests
         f.txtPeriodo.Text = "202511"
         Assert.Empty(Mensajes(Sub() f.txtQuincena.Focus()))
         Assert.Equal("2025-11", f.txtPeriodo.Text)
+        ' Coming back to the box and leaving it again takes the yyyy-MM text as it stands.
+        Assert.Empty(Mensajes(Sub() f.txtPeriodo.Focus()))
+        Assert.Empty(Mensajes(Sub() f.txtQuincena.Focus()))
         f.txtQuincena.Text = "2"
         Assert.Empty(Mensajes(Sub() f.Imprimir.PerformClick()))
         Dim Visor As AlmeRio.VisorReporte = CType(SelvaTec.My.MyProject.Forms.MenuPrincipal.MdiChildren.Last(Function(x) TypeOf x Is AlmeRio.VisorReporte), AlmeRio.VisorReporte)
         Dim Informe As ReportDocument = CType(Visor.crvReportes.ReportSource, ReportDocument)
         Assert.IsType(Of AlmeRio.LibroCompras)(Informe)
-        Assert.Equal("{CONTROL_PERIODOS.COPE_PERIODO}=2025-11 AND  {CONTROL_PERIODOS.COPE_NROQUINCENA}=2", Informe.RecordSelectionFormula)
+        Assert.Equal("{CONTROL_PERIODOS.COPE_PERIODO}='2025-11' AND  {CONTROL_PERIODOS.COPE_NROQUINCENA}=2", Informe.RecordSelectionFormula)
         Cerrar(Visor)
         Cerrar(f)
     End Sub

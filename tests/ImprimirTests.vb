@@ -31,7 +31,7 @@ Public Class ImprimirTests
         Dim Texto As String = Visor()
         Assert.Contains("Informe: LibroCompras", Texto)
         Assert.Contains("Razon_Social = Lecheria del Sur SpA", Texto)
-        Assert.Contains("Fórmula de selección: {CONTROL_PERIODOS.COPE_PERIODO}=2026", Texto)
+        Assert.Contains("Fórmula de selección: {CONTROL_PERIODOS.COPE_PERIODO}='2026-", Texto)
         Forma.Dispose()
     End Sub
 End Class

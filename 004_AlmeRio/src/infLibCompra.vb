@@ -22,6 +22,7 @@ Public Class infLibCompra
     Private Sub txtPeriodo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPeriodo.Validating
         Try
             If txtPeriodo.Text <> "" Then
+                txtPeriodo.Text = txtPeriodo.Text.Replace("-", "")
                 If txtPeriodo.Text.Length <> 6 Then
                     Throw New Exception("Formato incorrecto. (yyyyMM)")
                 End If
@@ -69,7 +70,7 @@ Public Class infLibCompra
         Try
             Dim _reporte As New LibroCompras
             Dim strFormula As String = ""
-            strFormula &= "{CONTROL_PERIODOS.COPE_PERIODO}=" & txtPeriodo.Text
+            strFormula &= "{CONTROL_PERIODOS.COPE_PERIODO}='" & txtPeriodo.Text.Replace("-", "").Insert(4, "-") & "'"
             strFormula &= " AND  {CONTROL_PERIODOS.COPE_NROQUINCENA}=" & txtQuincena.Text
             _reporte.RecordSelectionFormula = strFormula
 
