@@ -333,7 +333,11 @@ Module modGeneral
             ' If no image path is configured, the item keeps its designer image, tooltip and
             ' visibility whatever its flag says.
             If Not ImgB = "" Then
-                BTN.Items(i).Image = Image.FromFile(ImgB)
+                Dim imgAnterior As Image = BTN.Items(i).Image
+                Using imgArchivo As Image = Image.FromFile(ImgB)
+                    BTN.Items(i).Image = New Bitmap(imgArchivo)
+                End Using
+                If imgAnterior IsNot Nothing Then imgAnterior.Dispose()
                 BTN.Items(i).ToolTipText = Tip
                 BTN.Items(i).Visible = strVisible
             End If
@@ -372,15 +376,20 @@ Module modGeneral
 
         Dim reporRPT As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim conexion As New CrystalDecisions.Shared.ConnectionInfo
-        reporRPT.Load(archivoRPT) 'Ruta info
+        Try
+            reporRPT.Load(archivoRPT) 'Ruta info
 
-        reporRPT.DataSourceConnections.Item(0).SetConnection(str_Servidor, str_BD, str_User, str_Password)
-        reporRPT.VerifyDatabase()
-        ' valor parámetro a la razon social de la empresa por defecto
-        reporRPT.SetParameterValue("Razon_Social", "" & grl_Razon_Social)
-        reporRPT.SetParameterValue("Direccion", "" & grl_Direccion & ", " & grl_Comuna)
-        reporRPT.SetParameterValue("Ciudad_Pais", "" & grl_Ciudad & ", " & grl_Pais)
-        reporRPT.SetParameterValue("Giro", "" & grl_Giro)
+            reporRPT.DataSourceConnections.Item(0).SetConnection(str_Servidor, str_BD, str_User, str_Password)
+            reporRPT.VerifyDatabase()
+            ' valor parámetro a la razon social de la empresa por defecto
+            reporRPT.SetParameterValue("Razon_Social", "" & grl_Razon_Social)
+            reporRPT.SetParameterValue("Direccion", "" & grl_Direccion & ", " & grl_Comuna)
+            reporRPT.SetParameterValue("Ciudad_Pais", "" & grl_Ciudad & ", " & grl_Pais)
+            reporRPT.SetParameterValue("Giro", "" & grl_Giro)
+        Catch
+            reporRPT.Dispose()
+            Throw
+        End Try
 
 
         Return reporRPT
@@ -408,7 +417,7 @@ Module modGeneral
     Public Sub Posicionar_ComboBox(ByVal cb As ComboBox, ByVal VAR As String)
         Dim I As Long
 
-        cb.SelectedItem = -1
+        cb.SelectedIndex = -1
         If Trim(VAR) <> "" Then
             ' The combo is hidden during the scan so the stepping selection is not drawn.
             cb.Hide()
@@ -438,7 +447,7 @@ Module modGeneral
                 For i = 0 To str_Directorio.Split("\"c).Length - 1
                     str_dir &= str_Directorio.Split("\"c)(i)
 
-                    If Not System.IO.Directory.Exists(str_dir) Then
+                    If Not (str_Directorio.StartsWith("\\") AndAlso i < 3) AndAlso Not System.IO.Directory.Exists(str_dir) Then
                         System.IO.Directory.CreateDirectory(str_dir)
                     End If
                     str_dir &= "\"
