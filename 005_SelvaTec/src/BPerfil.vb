@@ -6,7 +6,7 @@ Public Class BPerfil
 
     Private Sub BPerfil_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on, so Enter moves focus like Tab and Shift+Enter moves it back.
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Not grdBuscar.Focused Then
             e.Handled = True
             Me.ProcessTabKey(Not e.Shift)
         End If
@@ -45,6 +45,8 @@ Public Class BPerfil
                 grdBuscar.DataSource = _clsPerfil.dsPerfil.Tables(0)
                 _clsPerfil.dsPerfil.Dispose()
             End If
+        Else
+            MsgBox(_clsPerfil.msgError)
         End If
     End Sub
 
