@@ -3,9 +3,9 @@ Public Class BSistema
     Dim g_Orden As String
     Dim g_forma As String
     Private Sub BSistema_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' KeyPreview is on, so Enter in any control moves focus like Tab, and Shift+Enter moves it
-        ' backwards.
-        If e.KeyCode = Keys.Enter Then
+        ' KeyPreview is on, so Enter in any control except the grid moves focus like Tab, and
+        ' Shift+Enter moves it backwards.
+        If e.KeyCode = Keys.Enter AndAlso Not grdBuscar.Focused Then
             e.Handled = True
             Me.ProcessTabKey(Not e.Shift)
         End If
@@ -46,6 +46,8 @@ Public Class BSistema
 
             End If
 
+        Else
+            MsgBox(_clsSistema.msgError, MsgBoxStyle.Exclamation)
         End If
 
     End Sub
