@@ -119,7 +119,10 @@ Public Class ControlAcceso
         _Empresas.BuscarTXT = "*****"
         Try
             _Empresas.BuscarMasivo()
-        Catch
+            If _Empresas.msgError <> "" Then Throw New Exception(_Empresas.msgError)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error !")
+            Exit Sub
         End Try
 
         Dim RUT_G As clsValviria.RUT
