@@ -13,7 +13,7 @@ Public Class MantPerfOpciones
     ''' cell instead of the next row.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        If Not Me.grdOpciones.Focused Then Return MyBase.ProcessCmdKey(msg, keyData)
+        If Not Me.grdOpciones.ContainsFocus Then Return MyBase.ProcessCmdKey(msg, keyData)
 
         If keyData <> Keys.Enter Then Return MyBase.ProcessCmdKey(msg, keyData)
 
