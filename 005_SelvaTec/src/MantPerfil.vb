@@ -63,7 +63,7 @@ Public Class MantPerfil
         ' An empty code skips the lookup, so focus can leave a blank box.
         If txtCodigo.Text <> "" Then
             If Not Buscar_Datos() Then
-                e.Cancel = False
+                e.Cancel = True
             End If
         End If
     End Sub
