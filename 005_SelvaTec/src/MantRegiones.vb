@@ -60,7 +60,7 @@ Public Class MantRegiones
 
     Private Sub txtCodigo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCodigo.Validating
         If txtCodigo.Text <> "" Then
-            If Buscar_Datos() = False Then e.Cancel = False
+            If Buscar_Datos() = False Then e.Cancel = True
         End If
     End Sub
 
