@@ -60,6 +60,8 @@ Public Class MantUsuario
         cboSucursal.SelectedIndex = -1
         txtPWD.Text = ""
         txtConfPWD.Text = ""
+        txtRUT.Text = ""
+        _rut = New clsValviria.RUT
         chkVigente.Checked = False
         dtpDesde.Value = Now
         dtpHasta.Value = Now
@@ -129,6 +131,8 @@ Public Class MantUsuario
                 ' The number and check digit are joined into one string, for example 12345678 and
                 ' "5" give "123456785".
                 _rut.Rut_Sin_Formato = _clsUsuario.RUT.ToString & _clsUsuario.DV
+            Else
+                _rut = New clsValviria.RUT
             End If
             txtRUT.Text = _rut.Rut_Con_Formato
             grdEmpresa.Rows.Clear()
@@ -216,7 +220,7 @@ Public Class MantUsuario
         End If
 
         Try
-            _clsUsuario.IDEmpresa = txtCodigo.Text
+            _clsUsuario.Codigo = txtCodigo.Text
             _clsUsuario.Eliminar()
             If _clsUsuario.msgError <> "" Then
                 Throw New Exception(_clsUsuario.msgError)
@@ -224,7 +228,7 @@ Public Class MantUsuario
                 Limpiar_Campos()
             End If
         Catch ex As Exception
-            MsgBox(Replace(_clsUsuario.msgError, "<BR>", vbCrLf))
+            MsgBox(Replace(ex.Message, "<BR>", vbCrLf))
         End Try
     End Sub
 
