@@ -29,6 +29,7 @@ Public Class MantUsuarioOpciones
         ' This stops the focused control's validation from blocking the close, for example a cell
         ' whose date was rejected.
         Me.ActiveControl.CausesValidation = False
+        e.Cancel = False
     End Sub
     Private Sub MantUsuarioOpciones_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyCode 13 is Enter. KeyPreview lets the form see it before the control does, and
