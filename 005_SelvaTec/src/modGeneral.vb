@@ -128,7 +128,9 @@ Module modGeneral
         ' file does not exist.
         ExisteLogo = IO.File.Exists(grl_ImagenFondoMDI)
         If ExisteLogo Then
-            FRM.BackgroundImage = Image.FromFile(grl_ImagenFondoMDI)
+            Using imgFondo As Image = Image.FromFile(grl_ImagenFondoMDI)
+                FRM.BackgroundImage = New Bitmap(imgFondo)
+            End Using
             FRM.BackgroundImageLayout = ImageLayout.Stretch
         Else
             FRM.BackColor = Color.FromName(grl_ColorFondoFRM)
@@ -270,6 +272,7 @@ Module modGeneral
         Dim CRA As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim CCI As New CrystalDecisions.Shared.ConnectionInfo
 
+        Try
         CRA.Load(archivoRPT)
 
         CRA.DataSourceConnections.Item(0).SetConnection(str_Servidor, str_BD, str_User, str_Password)
@@ -280,6 +283,10 @@ Module modGeneral
         CRA.SetParameterValue("Direccion", "" & grl_Direccion & ", " & grl_Comuna)
         CRA.SetParameterValue("Ciudad_Pais", "" & grl_Ciudad & ", " & grl_Pais)
         CRA.SetParameterValue("Giro", "" & grl_Giro)
+        Catch
+            CRA.Dispose()
+            Throw
+        End Try
 
 
         Return CRA
@@ -303,7 +310,7 @@ Module modGeneral
     End Function
 
     Public Sub Posicionar_ComboBox(ByVal cb As System.Windows.Forms.ComboBox, ByVal VAR As String)
-        cb.SelectedItem = -1
+        cb.SelectedIndex = -1
         If Trim(VAR) <> "" Then
             ' The combo is hidden while the loop steps through items, and each SelectedIndex
             ' change raises SelectedIndexChanged.
