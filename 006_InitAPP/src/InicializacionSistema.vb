@@ -94,7 +94,7 @@ Public Class InicializacionSistema
                                         For Each File As String In Directory.GetFiles(CurDir, "*.csv", SearchOption.AllDirectories)
                                             lblProceso.Text = "Actualizando Datos (" & File.Substring(File.LastIndexOf("\") + 1).ToString & ")"
                                             lblProceso.Refresh()
-                                            If Not ImportarDatos(File.Substring(File.LastIndexOf("\") + 1).ToString) Then
+                                            If Not ImportarDatos(File) Then
                                                 bln = False
                                                 Exit For
                                             End If
@@ -317,6 +317,10 @@ Public Class InicializacionSistema
             str_Cnn = Replace(str_Cnn, "@DATA", "Master")
 
             clsConexion.Execute("CREATE DATABASE " & txtBD.Text & " ON ( NAME = Alondra_dat, FILENAME = '" & Replace(txtUbicacion.Text, "'", "''") & "\" & txtBD.Text & ".mdf') LOG ON ( NAME = Alondra_log, FILENAME = '" & Replace(txtUbicacion.Text, "'", "''") & "\" & txtBD.Text & "_log.ldf')", , str_Cnn, dsTmp)
+            If clsConexion.getError <> "" Then
+                MsgBox(clsConexion.getError, MsgBoxStyle.SystemModal + MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "ERROR BD")
+                bnln = False
+            End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.SystemModal + MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "ERROR BD")
             bnln = False
@@ -374,7 +378,7 @@ Public Class InicializacionSistema
     Public Function CrearScript(ByVal Archivo As String) As Boolean
         Dim bnln As Boolean = True
         Try
-            Dim readerCStructure As New System.IO.StreamReader(Archivo)
+            Using readerCStructure As New System.IO.StreamReader(Archivo)
             Dim Line As String = ""
             Dim str_Script As String = ""
             Dim str_Cnn As String = str_Conexion
@@ -397,6 +401,7 @@ Public Class InicializacionSistema
                 End If
             Loop Until Line Is Nothing
             readerCStructure.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "error")
             bnln = False
@@ -468,7 +473,7 @@ Public Class InicializacionSistema
     Public Function ImportarDatos(ByVal Archivo As String) As Boolean
         Dim bnln As Boolean = True
         Try
-            Dim readerCStructure As New System.IO.StreamReader(Archivo)
+            Using readerCStructure As New System.IO.StreamReader(Archivo)
 
             Dim Line As String = ""
             Dim str_SQL As String = ""
@@ -514,6 +519,7 @@ Public Class InicializacionSistema
             Loop Until Line Is Nothing
 
             readerCStructure.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "error")
