@@ -13,7 +13,7 @@ Public Class BUsuario
     ''' held.
     ''' </summary>
     Private Sub BUsuario_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Not grdBuscar.Focused Then
             e.Handled = True
             ProcessTabKey(Not e.Shift)
         End If
