@@ -98,7 +98,7 @@ Public Class MantUsuario
     Private Sub txtCodigo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCodigo.Validating
         If txtCodigo.Text <> "" Then
             If Not Buscar_Datos() Then
-                e.Cancel = False
+                e.Cancel = True
             End If
         End If
     End Sub
