@@ -12,7 +12,7 @@ Public Class MantUsuarioOpciones
     Private Busca As String
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        If Not grdOpciones.Focused Then
+        If Not grdOpciones.ContainsFocus Then
             Return MyBase.ProcessCmdKey(msg, keyData)
         End If
         ' Inside the grid, Enter is turned into Tab to move to the next cell. Other keys and other
