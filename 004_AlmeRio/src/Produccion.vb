@@ -171,6 +171,7 @@ Public Class Produccion
     Private Sub txtPeriodo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtPeriodo.Validating
         Try
             If txtPeriodo.Text <> "" Then
+                txtPeriodo.Text = txtPeriodo.Text.Replace("-", "")
                 If txtPeriodo.Text.Length <> 6 Then Throw New Exception("Formato incorrecto. (yyyyMM)")
                 txtPeriodo.Text = txtPeriodo.Text.Substring(0, 4) & "-" & txtPeriodo.Text.Substring(4, 2)
                 ' IsDate rejects a month such as 00 or 13 after the dash is inserted.

@@ -55,6 +55,7 @@ Public Class infTotalxPlanta
         Try
             ' An empty period skips the check, so cleared fields pass validation.
             If txtPeriodo.Text <> "" Then
+                txtPeriodo.Text = txtPeriodo.Text.Replace("-", "")
                 If txtPeriodo.Text.Length <> 6 Then Throw New Exception("Formato incorrecto. (yyyyMM)")
                 ' A 6-character value splits as yyyyMM; "202405" becomes "2024-05" before the
                 ' IsDate check, while "202413" fails as month 13.
