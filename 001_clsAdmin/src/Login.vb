@@ -222,76 +222,76 @@ Public Class Login
                     Dim ComandosSQL As OleDbCommand = New OleDbCommand()
 
                     Try
-                    Str_Con.Str_Conexion = _strConexion
-                    ComandosSQL.Connection = Str_Con.AbrirConexion
+                        Str_Con.Str_Conexion = _strConexion
+                        ComandosSQL.Connection = Str_Con.AbrirConexion
 
-                    If Str_Con.Conexion_Exitosa = True Then
-                        With ComandosSQL
-                            .CommandType = CommandType.StoredProcedure
-                            .CommandText = "admi_Control_Acceso"
+                        If Str_Con.Conexion_Exitosa = True Then
+                            With ComandosSQL
+                                .CommandType = CommandType.StoredProcedure
+                                .CommandText = "admi_Control_Acceso"
 
-                            .Parameters.Add("@USUARIO", OleDbType.VarChar, 15).Value = _IDUsuario
-                            .Parameters.Add("@NomUser", OleDbType.VarChar, 75).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Id_Empresa", OleDbType.VarChar, 25).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Empresa", OleDbType.VarChar, 50).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Rut_Empresa", OleDbType.Decimal, 10).Direction = ParameterDirection.Output
-                            .Parameters.Add("@DV_Empresa", OleDbType.Char, 1).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Id_Sucursal", OleDbType.Integer, 4).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Sucursal", OleDbType.VarChar, 50).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Direccion", OleDbType.VarChar, 100).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Pais", OleDbType.VarChar, 35).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Ciudad", OleDbType.VarChar, 35).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Comuna", OleDbType.VarChar, 35).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Logo", OleDbType.VarChar, 255).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Vigencia", OleDbType.Char, 1).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Titulo_Menu", OleDbType.VarChar, 50).Direction = ParameterDirection.Output
-                            .Parameters.Add("@PerfilUsuario", OleDbType.VarChar, 30).Direction = ParameterDirection.Output
-                            .Parameters.Add("@IDPerfilUsuario", OleDbType.Integer).Direction = ParameterDirection.Output
-                            .Parameters.Add("@Giro", OleDbType.VarChar, 100).Direction = ParameterDirection.Output
-                            ' --------------------------------------
-                            .Parameters.Add("@STR_ERROR", OleDbType.VarChar, 255).Direction = ParameterDirection.Output
-                            .ExecuteNonQuery()
-                        End With
+                                .Parameters.Add("@USUARIO", OleDbType.VarChar, 15).Value = _IDUsuario
+                                .Parameters.Add("@NomUser", OleDbType.VarChar, 75).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Id_Empresa", OleDbType.VarChar, 25).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Empresa", OleDbType.VarChar, 50).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Rut_Empresa", OleDbType.Decimal, 10).Direction = ParameterDirection.Output
+                                .Parameters.Add("@DV_Empresa", OleDbType.Char, 1).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Id_Sucursal", OleDbType.Integer, 4).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Sucursal", OleDbType.VarChar, 50).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Direccion", OleDbType.VarChar, 100).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Pais", OleDbType.VarChar, 35).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Ciudad", OleDbType.VarChar, 35).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Comuna", OleDbType.VarChar, 35).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Logo", OleDbType.VarChar, 255).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Vigencia", OleDbType.Char, 1).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Titulo_Menu", OleDbType.VarChar, 50).Direction = ParameterDirection.Output
+                                .Parameters.Add("@PerfilUsuario", OleDbType.VarChar, 30).Direction = ParameterDirection.Output
+                                .Parameters.Add("@IDPerfilUsuario", OleDbType.Integer).Direction = ParameterDirection.Output
+                                .Parameters.Add("@Giro", OleDbType.VarChar, 100).Direction = ParameterDirection.Output
+                                ' --------------------------------------
+                                .Parameters.Add("@STR_ERROR", OleDbType.VarChar, 255).Direction = ParameterDirection.Output
+                                .ExecuteNonQuery()
+                            End With
 
-                        If ComandosSQL.Parameters("@STR_ERROR").Value = "OK" Then
-                            If ComandosSQL.Parameters("@Vigencia").Value = "V" Or _
-                            ComandosSQL.Parameters("@Vigencia").Value = "C" Then
+                            If ComandosSQL.Parameters("@STR_ERROR").Value = "OK" Then
+                                If ComandosSQL.Parameters("@Vigencia").Value = "V" Or _
+                                ComandosSQL.Parameters("@Vigencia").Value = "C" Then
 
-                                _NomUser = ComandosSQL.Parameters("@NomUser").Value
-                                _IDEmpresa = ComandosSQL.Parameters("@Id_Empresa").Value
-                                _RazonSocial = ComandosSQL.Parameters("@Empresa").Value
-                                _RutEmpresa = ComandosSQL.Parameters("@Rut_Empresa").Value
-                                _DVEmpresa = ComandosSQL.Parameters("@DV_Empresa").Value
-                                _IDSucursal = ComandosSQL.Parameters("@Id_Sucursal").Value
-                                _Sucursal = ComandosSQL.Parameters("@Sucursal").Value
-                                _Direccion = ComandosSQL.Parameters("@Direccion").Value
-                                _Pais = ComandosSQL.Parameters("@Pais").Value
-                                _Ciudad = ComandosSQL.Parameters("@Ciudad").Value
-                                _Comuna = ComandosSQL.Parameters("@Comuna").Value
-                                _Logo = ComandosSQL.Parameters("@Logo").Value
-                                _Giro = ComandosSQL.Parameters("@Giro").Value
-                                _Titulo_Menu = ComandosSQL.Parameters("@Titulo_Menu").Value
-                                _PerfilUsuario = ComandosSQL.Parameters("@PerfilUsuario").Value
-                                _IDPerfilUsuario = ComandosSQL.Parameters("@IDPerfilUsuario").Value
+                                    _NomUser = ComandosSQL.Parameters("@NomUser").Value
+                                    _IDEmpresa = ComandosSQL.Parameters("@Id_Empresa").Value
+                                    _RazonSocial = ComandosSQL.Parameters("@Empresa").Value
+                                    _RutEmpresa = ComandosSQL.Parameters("@Rut_Empresa").Value
+                                    _DVEmpresa = ComandosSQL.Parameters("@DV_Empresa").Value
+                                    _IDSucursal = ComandosSQL.Parameters("@Id_Sucursal").Value
+                                    _Sucursal = ComandosSQL.Parameters("@Sucursal").Value
+                                    _Direccion = ComandosSQL.Parameters("@Direccion").Value
+                                    _Pais = ComandosSQL.Parameters("@Pais").Value
+                                    _Ciudad = ComandosSQL.Parameters("@Ciudad").Value
+                                    _Comuna = ComandosSQL.Parameters("@Comuna").Value
+                                    _Logo = ComandosSQL.Parameters("@Logo").Value
+                                    _Giro = ComandosSQL.Parameters("@Giro").Value
+                                    _Titulo_Menu = ComandosSQL.Parameters("@Titulo_Menu").Value
+                                    _PerfilUsuario = ComandosSQL.Parameters("@PerfilUsuario").Value
+                                    _IDPerfilUsuario = ComandosSQL.Parameters("@IDPerfilUsuario").Value
 
+
+                                Else
+
+                                    _Error = "Acceso Negado."
+
+                                End If
 
                             Else
 
-                                _Error = "Acceso Negado."
+                                _Error = ComandosSQL.Parameters("@STR_ERROR").Value
 
                             End If
 
                         Else
 
-                            _Error = ComandosSQL.Parameters("@STR_ERROR").Value
+                            _Error = "Error de conexión con la Base de Datos."
 
                         End If
-
-                    Else
-
-                        _Error = "Error de conexión con la Base de Datos."
-
-                    End If
 
                     Finally
                         Str_Con.CerrarConexion(ComandosSQL.Connection)

@@ -61,13 +61,13 @@ Public Class CargaInformix
             Conexion.Str_Conexion = _strConexion
             Conn = Conexion.AbrirConexion()
             Try
-            ' Both bounds are sent as quoted strings with single quotes doubled. A bound left as
-            ' Nothing is sent as an empty string, because Replace returns Nothing for it and &
-            ' treats Nothing as empty.
-            Conexion.ExecuteO("LiqLeche_Extrae_Informix ", "@des_Cooper ='" & Replace(CoopDesde, "'", "''") & "' , @has_Cooper = '" & Replace(CoopHasta, "'", "''") & "'", Conn)
-            If (Conexion.getError <> "") Then
-                Throw New Exception(Conexion.getError)
-            End If
+                ' Both bounds are sent as quoted strings with single quotes doubled. A bound left as
+                ' Nothing is sent as an empty string, because Replace returns Nothing for it and &
+                ' treats Nothing as empty.
+                Conexion.ExecuteO("LiqLeche_Extrae_Informix ", "@des_Cooper ='" & Replace(CoopDesde, "'", "''") & "' , @has_Cooper = '" & Replace(CoopHasta, "'", "''") & "'", Conn)
+                If (Conexion.getError <> "") Then
+                    Throw New Exception(Conexion.getError)
+                End If
             Finally
                 If Conn IsNot Nothing Then
                     Conn.Close()

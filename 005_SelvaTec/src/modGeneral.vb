@@ -273,16 +273,16 @@ Module modGeneral
         Dim CCI As New CrystalDecisions.Shared.ConnectionInfo
 
         Try
-        CRA.Load(archivoRPT)
+            CRA.Load(archivoRPT)
 
-        CRA.DataSourceConnections.Item(0).SetConnection(str_Servidor, str_BD, str_User, str_Password)
-        CRA.VerifyDatabase()
+            CRA.DataSourceConnections.Item(0).SetConnection(str_Servidor, str_BD, str_User, str_Password)
+            CRA.VerifyDatabase()
 
-        'Parametros Standard
-        CRA.SetParameterValue("Razon_Social", "" & grl_Razon_Social)
-        CRA.SetParameterValue("Direccion", "" & grl_Direccion & ", " & grl_Comuna)
-        CRA.SetParameterValue("Ciudad_Pais", "" & grl_Ciudad & ", " & grl_Pais)
-        CRA.SetParameterValue("Giro", "" & grl_Giro)
+            'Parametros Standard
+            CRA.SetParameterValue("Razon_Social", "" & grl_Razon_Social)
+            CRA.SetParameterValue("Direccion", "" & grl_Direccion & ", " & grl_Comuna)
+            CRA.SetParameterValue("Ciudad_Pais", "" & grl_Ciudad & ", " & grl_Pais)
+            CRA.SetParameterValue("Giro", "" & grl_Giro)
         Catch
             CRA.Dispose()
             Throw

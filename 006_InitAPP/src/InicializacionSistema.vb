@@ -379,28 +379,28 @@ Public Class InicializacionSistema
         Dim bnln As Boolean = True
         Try
             Using readerCStructure As New System.IO.StreamReader(Archivo)
-            Dim Line As String = ""
-            Dim str_Script As String = ""
-            Dim str_Cnn As String = str_Conexion
-            str_Cnn = Replace(str_Cnn, "@USR", txtUser.Text)
-            str_Cnn = Replace(str_Cnn, "@PWD", txtPWD.Text)
-            str_Cnn = Replace(str_Cnn, "@SVR", txtSvr.Text)
-            str_Cnn = Replace(str_Cnn, "@DATA", txtBD.Text)
-            Do
-                Line = readerCStructure.ReadLine
+                Dim Line As String = ""
+                Dim str_Script As String = ""
+                Dim str_Cnn As String = str_Conexion
+                str_Cnn = Replace(str_Cnn, "@USR", txtUser.Text)
+                str_Cnn = Replace(str_Cnn, "@PWD", txtPWD.Text)
+                str_Cnn = Replace(str_Cnn, "@SVR", txtSvr.Text)
+                str_Cnn = Replace(str_Cnn, "@DATA", txtBD.Text)
+                Do
+                    Line = readerCStructure.ReadLine
 
-                If UCase(Line) = "GO" Then
-                    clsConexion.Execute(str_Script, , str_Cnn)
+                    If UCase(Line) = "GO" Then
+                        clsConexion.Execute(str_Script, , str_Cnn)
 
-                    If clsConexion.getError <> "" Then
-                        Throw New Exception("Error (C201) al inicializar Sistema - " & Archivo & "." & vbCrLf & "Contactese con personal de IXTADOR Solutions Ltda." & vbCrLf & vbCrLf & "www.alvilia.cl " & vbCrLf & "info@alvilia.cl - contacto@alvilia.cl")
+                        If clsConexion.getError <> "" Then
+                            Throw New Exception("Error (C201) al inicializar Sistema - " & Archivo & "." & vbCrLf & "Contactese con personal de IXTADOR Solutions Ltda." & vbCrLf & vbCrLf & "www.alvilia.cl " & vbCrLf & "info@alvilia.cl - contacto@alvilia.cl")
+                        End If
+                        str_Script = ""
+                    Else
+                        str_Script &= Replace(Replace(Replace(Line, Chr(13), ""), Chr(13) & Chr(10), ""), Chr(10), "") & vbCrLf
                     End If
-                    str_Script = ""
-                Else
-                    str_Script &= Replace(Replace(Replace(Line, Chr(13), ""), Chr(13) & Chr(10), ""), Chr(10), "") & vbCrLf
-                End If
-            Loop Until Line Is Nothing
-            readerCStructure.Close()
+                Loop Until Line Is Nothing
+                readerCStructure.Close()
             End Using
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "error")
@@ -475,50 +475,50 @@ Public Class InicializacionSistema
         Try
             Using readerCStructure As New System.IO.StreamReader(Archivo)
 
-            Dim Line As String = ""
-            Dim str_SQL As String = ""
-            Dim str_Cnn As String = str_Conexion
-            str_Cnn = Replace(str_Cnn, "@USR", txtUser.Text)
-            str_Cnn = Replace(str_Cnn, "@PWD", txtPWD.Text)
-            str_Cnn = Replace(str_Cnn, "@SVR", txtSvr.Text)
-            str_Cnn = Replace(str_Cnn, "@DATA", txtBD.Text)
-            Dim TablaActualizar As String
-            Dim TipoDato As String
-            Dim i As Integer
-            TablaActualizar = readerCStructure.ReadLine
-            TipoDato = readerCStructure.ReadLine
-            Do
-                Line = readerCStructure.ReadLine
-                If Line <> Nothing Then
-                    'Reemplazando los elementos dentro del programa
-                    Reemplazar_Datos(Line)
-                    'Pasando a la SQL
-                    str_SQL = ""
-                    For i = 0 To Line.Split("|").Length - 1
-                        If Line.Split("|")(i) = "" Then
-                            str_SQL &= "NULL, "
-                        Else
-                            If TipoDato.Split("|")(i) = "C" Then
-                                str_SQL &= "'" & Line.Split("|")(i) & "', "
-                            ElseIf TipoDato.Split("|")(i) = "D" Then
-                                str_SQL &= "convert(datetime, '" & Line.Split("|")(i) & "', 20), "
+                Dim Line As String = ""
+                Dim str_SQL As String = ""
+                Dim str_Cnn As String = str_Conexion
+                str_Cnn = Replace(str_Cnn, "@USR", txtUser.Text)
+                str_Cnn = Replace(str_Cnn, "@PWD", txtPWD.Text)
+                str_Cnn = Replace(str_Cnn, "@SVR", txtSvr.Text)
+                str_Cnn = Replace(str_Cnn, "@DATA", txtBD.Text)
+                Dim TablaActualizar As String
+                Dim TipoDato As String
+                Dim i As Integer
+                TablaActualizar = readerCStructure.ReadLine
+                TipoDato = readerCStructure.ReadLine
+                Do
+                    Line = readerCStructure.ReadLine
+                    If Line <> Nothing Then
+                        'Reemplazando los elementos dentro del programa
+                        Reemplazar_Datos(Line)
+                        'Pasando a la SQL
+                        str_SQL = ""
+                        For i = 0 To Line.Split("|").Length - 1
+                            If Line.Split("|")(i) = "" Then
+                                str_SQL &= "NULL, "
                             Else
-                                str_SQL &= Line.Split("|")(i) & ", "
+                                If TipoDato.Split("|")(i) = "C" Then
+                                    str_SQL &= "'" & Line.Split("|")(i) & "', "
+                                ElseIf TipoDato.Split("|")(i) = "D" Then
+                                    str_SQL &= "convert(datetime, '" & Line.Split("|")(i) & "', 20), "
+                                Else
+                                    str_SQL &= Line.Split("|")(i) & ", "
+                                End If
                             End If
+                        Next
+                        str_SQL = "insert " & TablaActualizar & " values (" & Mid(str_SQL, 1, Len(str_SQL) - 2) & ")"
+                        clsConexion.Execute(str_SQL, , str_Cnn)
+                        If clsConexion.getError <> "" Then
+                            Throw New Exception("Error (C201) al inicializar Sistema - " & Archivo & "." & vbCrLf & "Contactese con personal de IXTADOR Solutions Ltda." & vbCrLf & vbCrLf & "www.alvilia.cl " & vbCrLf & "info@alvilia.cl - contacto@alvilia.cl")
                         End If
-                    Next
-                    str_SQL = "insert " & TablaActualizar & " values (" & Mid(str_SQL, 1, Len(str_SQL) - 2) & ")"
-                    clsConexion.Execute(str_SQL, , str_Cnn)
-                    If clsConexion.getError <> "" Then
-                        Throw New Exception("Error (C201) al inicializar Sistema - " & Archivo & "." & vbCrLf & "Contactese con personal de IXTADOR Solutions Ltda." & vbCrLf & vbCrLf & "www.alvilia.cl " & vbCrLf & "info@alvilia.cl - contacto@alvilia.cl")
+                        str_SQL = ""
+                        BarraP.Refresh()
+
                     End If
-                    str_SQL = ""
-                    BarraP.Refresh()
+                Loop Until Line Is Nothing
 
-                End If
-            Loop Until Line Is Nothing
-
-            readerCStructure.Close()
+                readerCStructure.Close()
             End Using
 
         Catch ex As Exception
