@@ -153,11 +153,10 @@ Public Class Cad
             dsDataSet.Dispose()
 
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             ' Rethrowing with only the message drops the original exception type and stack trace,
             ' so callers can only inspect the text.
             Throw New Exception(ex.Message)
-        Finally
-            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
 
     End Sub
@@ -191,9 +190,8 @@ Public Class Cad
             dsDataSet.Dispose()
 
         Catch ex As Exception
-            Throw New Exception(ex.Message)
-        Finally
             If _Conn IsNot Nothing Then _Conn.Close()
+            Throw New Exception(ex.Message)
         End Try
     End Sub
 

@@ -117,7 +117,7 @@ Public Class FacturaCop
         Catch ex As Exception
             Throw New Exception(ex.Message)
         Finally
-            If _Conn IsNot Nothing Then Conn.CerrarConexion(_Conn)
+            Conn.CerrarConexion(_Conn)
         End Try
     End Sub
 #End Region

@@ -120,11 +120,10 @@ Public Class MantTpoCtaBco
             da.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
+            If _Conn IsNot Nothing Then _Conn.Close()
             ' Only the message is passed on, so callers always get a plain Exception. Existe keeps
             ' its previous value when the call fails.
             Throw New Exception(ex.Message)
-        Finally
-            If _Conn IsNot Nothing Then _Conn.Close()
         End Try
     End Sub
 
@@ -153,9 +152,8 @@ Public Class MantTpoCtaBco
             da.Dispose()
             dsDataSet.Dispose()
         Catch ex As Exception
-            Throw New Exception(ex.Message)
-        Finally
             If _Conn IsNot Nothing Then _Conn.Close()
+            Throw New Exception(ex.Message)
         End Try
     End Sub
 
@@ -267,9 +265,8 @@ Public Class MantTpoCtaBco
             Cnn.CerrarConexion(_Conn)
             da.Dispose()
         Catch ex As Exception
-            Throw New Exception(ex.Message)
-        Finally
             If _Conn IsNot Nothing Then _Conn.Close()
+            Throw New Exception(ex.Message)
         End Try
     End Sub
 End Class
