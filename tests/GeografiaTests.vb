@@ -258,6 +258,14 @@ Public Class GeografiaTests
         Assert.Equal({"Chile", "62", "Punta Arenas"}, {f.cboPais.Text, f.TxtCodigo.Text, f.TxtDescripcion.Text})
         Assert.Equal({"¿Seguro que desea eliminar esta Ciudad?"}, Mensajes(Sub() f.Eliminar.PerformClick(), "Yes"))
         Assert.Equal(0, Cuenta("CIUDAD where PAIS_ID_PAIS = ? and CIUD_ID_CIUDAD = ?", "CL", 62))
+        ' A country saved after the form opened is not in its combo: no other country is taken for it.
+        Dim p As New clsAdmin.Paises With {.strConexion = str_Conexion, .IDPais = "QZ", .Descripcion = "Quzlandia", .CodigoAduna = 7}
+        p.Grabar()
+        c = New clsAdmin.Ciudades With {.strConexion = str_Conexion, .IDPais = "QZ", .IDCiudad = 63, .Descripcion = "Quzburgo"}
+        c.Grabar()
+        Assert.Equal({"Debe seleccionar un País."}, Elegir(Of BCiudad)(Sub() f.Buscar.PerformClick(), "Quzburgo"))
+        c.Eliminar() : p.Eliminar()
+        f.TxtCodigo.Text = ""
         f.Close()
     End Sub
 

@@ -412,7 +412,7 @@ Module modGeneral
 
     ''' <summary>
     ''' Finds the item whose code equals the trimmed VAR by selecting each item in turn.
-    ''' SelectedIndexChanged fires for every step. If nothing matches, the last item stays selected.
+    ''' SelectedIndexChanged fires for every step. If nothing matches, no item stays selected.
     ''' </summary>
     Public Sub Posicionar_ComboBox(ByVal cb As ComboBox, ByVal VAR As String)
         Dim I As Long
@@ -426,6 +426,8 @@ Module modGeneral
                 If Rescata_Codigo_Combo(cb) = Trim(VAR) Then Exit For
             Next
             cb.Show()
+            ' A bound combo set to -1 first moves to its first item, so -1 is set twice.
+            If Rescata_Codigo_Combo(cb) <> Trim(VAR) Then cb.SelectedIndex = -1 : cb.SelectedIndex = -1
         End If
 
     End Sub

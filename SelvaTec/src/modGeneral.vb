@@ -317,13 +317,15 @@ Module modGeneral
             cb.Hide()
             For I As Long = 0 To cb.Items.Count - 1
                 cb.SelectedIndex = I
-                ' The first item whose code equals the trimmed value wins. If none matches, the
-                ' last item stays selected.
+                ' The first item whose code equals the trimmed value wins. If none matches, no
+                ' item stays selected.
                 If Rescata_Codigo_Combo(cb) = Trim(VAR) Then
                     Exit For
                 End If
             Next
             cb.Show()
+            ' A bound combo set to -1 first moves to its first item, so -1 is set twice.
+            If Rescata_Codigo_Combo(cb) <> Trim(VAR) Then cb.SelectedIndex = -1 : cb.SelectedIndex = -1
         End If
 
     End Sub
