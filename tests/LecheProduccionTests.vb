@@ -129,23 +129,23 @@ Public Class LecheProduccionTests
     Public Sub LineasManualesSeCalculanYGraban()
         Dim Control As clsLeche.ControlPeriodo = NuevoPeriodo("2026-09", 2)
         Dim Forma As AlmeRio.Produccion = Abierto(Control.DTO.COPE_ID)
-        Assert.Equal({"36295|35295"}, LineaManual(Forma, "102", "110004", "Precio", "305", "Lts", "100", "Neto", "30500", "IVA", "5795", "Anticipo", "-1000"))
+        Assert.Equal({"36295|35295"}, LineaManual(Forma, "102", "110004", "Precio", "305", "Lts", "100", "Neto", "30500", "IVA", "5795", "Anticipo", "1000"))
         Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-        Assert.Equal("102/110004/100.00/30500.00/5795.00/36295.00/-1000.00/35295.00/1", Produccion(Control.DTO.COPE_ID))
+        Assert.Equal("102/110004/100.00/30500.00/5795.00/36295.00/1000.00/35295.00/1", Produccion(Control.DTO.COPE_ID))
 
         ' A second visit keeps the saved line (the dialog hands its rows back with their ManID).
         BuscarFolio(Forma, Control.DTO.COPE_ID)
         Assert.Equal({"1190|1190"}, LineaManual(Forma, "101", "110001", "Lts", "4", "Neto", "1000", "IVA", "190", "Anticipo", "0"))
         Assert.Equal(2, Forma.dgvManual.Rows.Count)
         Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-        Assert.Equal("101/110001/4.00/1000.00/190.00/1190.00/0.00/1190.00/1;102/110004/100.00/30500.00/5795.00/36295.00/-1000.00/35295.00/1", Produccion(Control.DTO.COPE_ID))
+        Assert.Equal("101/110001/4.00/1000.00/190.00/1190.00/0.00/1190.00/1;102/110004/100.00/30500.00/5795.00/36295.00/1000.00/35295.00/1", Produccion(Control.DTO.COPE_ID))
         ' A saved line brought back and changed is replaced under its own id; the other line stays.
         Dim Linea As String = Valor("SELECT PRO_ID FROM PRODUCCION_LECHE WHERE COPE_ID = ? AND PLAT_ID = 2", Control.DTO.COPE_ID)
         BuscarFolio(Forma, Control.DTO.COPE_ID)
-        Assert.Equal({"72590|71590"}, LineaManual(Forma, "102", "110004", "Lts", "200", "Neto", "61000", "IVA", "11590", "Anticipo", "-1000"))
+        Assert.Equal({"72590|71590"}, LineaManual(Forma, "102", "110004", "Lts", "200", "Neto", "61000", "IVA", "11590", "Anticipo", "1000"))
         Assert.Equal(2, Forma.dgvManual.Rows.Count)
         Assert.Empty(Mensajes(Sub() Forma.Grabar.PerformClick()))
-        Assert.Equal("101/110001/4.00/1000.00/190.00/1190.00/0.00/1190.00/1;102/110004/200.00/61000.00/11590.00/72590.00/-1000.00/71590.00/1", Produccion(Control.DTO.COPE_ID))
+        Assert.Equal("101/110001/4.00/1000.00/190.00/1190.00/0.00/1190.00/1;102/110004/200.00/61000.00/11590.00/72590.00/1000.00/71590.00/1", Produccion(Control.DTO.COPE_ID))
         Assert.Equal(Linea, Valor("SELECT PRO_ID FROM PRODUCCION_LECHE WHERE COPE_ID = ? AND PLAT_ID = 2", Control.DTO.COPE_ID))
 
         BuscarFolio(Forma, Control.DTO.COPE_ID)

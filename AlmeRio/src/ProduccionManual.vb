@@ -190,7 +190,7 @@ Public Class ProduccionManual
             If Not IsNumeric(dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value) Then dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value = 0
             If Not IsNumeric(dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value) Then dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value = 0
             If dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value.ToString <> "" And dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value.ToString <> "" Then
-                dgvManualIngreso.Rows(e.RowIndex).Cells("APagar").Value = Math.Round(Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value) + Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value), 2)
+                dgvManualIngreso.Rows(e.RowIndex).Cells("APagar").Value = Math.Round(Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Total").Value) - Convert.ToDecimal(dgvManualIngreso.Rows(e.RowIndex).Cells("Anticipo").Value), 2)
             End If
 
         End If
