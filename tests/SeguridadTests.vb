@@ -184,6 +184,10 @@ Public Class SeguridadTests
 
         Dialogo(Of BPerfil)(Sub() F.Buscar.PerformClick(), Sub(B)
                                                                B.TxtDescripcion.Text = "Audit"
+                                                               B.cboVigente.SelectedIndex = 1
+                                                               B.btnBuscar.PerformClick()
+                                                               Assert.Empty(B.grdBuscar.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow))
+                                                               B.cboVigente.SelectedIndex = 0
                                                                B.btnBuscar.PerformClick()
                                                                Assert.Equal("Vigente", CStr(B.grdBuscar.Item(2, 0).Value))
                                                                Elegir(B.grdBuscar, "61")

@@ -37,6 +37,7 @@ Public Class BPerfil
         _clsPerfil.Orden = g_Orden
         _clsPerfil.Forma = g_forma
         _clsPerfil.BuscarTXT = TxtDescripcion.Text
+        _clsPerfil.BuscarVigencia = Choose(cboVigente.SelectedIndex + 1, "S", "N", "")
         _clsPerfil.BuscarMasivo()
         If _clsPerfil.msgError = "" Then
             If _clsPerfil.Existe = True Then
