@@ -208,7 +208,18 @@ Public Class DocumentosLecheTests
         Emision.GenPDF(Pdf)
         Dim Carta As New iTextSharp.text.pdf.PdfReader(Pdf)
         Assert.Contains(Enumerable.Range(1, Carta.NumberOfPages), Function(p) Contenido(Pdf, p).Contains("(95999)"))
+        ' The letter is addressed to the first row's producer, by name and tax id.
+        Dim Primera As DataRow = Emision.dspreliquidacion.Tables(0).Rows(0)
+        Assert.Contains(EnFuentePDF("Sr.(es): " & CStr(Primera("PROD_RAZON_SOCIAL")) & "."), Contenido(Pdf, 1))
+        Assert.Contains(EnFuentePDF("Rut: " & CStr(Primera("RUT"))), Contenido(Pdf, 1))
     End Sub
+
+    ''' <summary>Texto as a page's content holds it when drawn in the FuentePDF font (glyph ids, Identity-H).</summary>
+    Private Shared Function EnFuentePDF(ByVal Texto As String) As String
+        Dim Fuente As Object = iTextSharp.text.pdf.BaseFont.CreateFont(Configuration.ConfigurationManager.AppSettings("FuentePDF"), iTextSharp.text.pdf.BaseFont.IDENTITY_H, iTextSharp.text.pdf.BaseFont.NOT_EMBEDDED)
+        Dim Glifos As Byte() = Texto.SelectMany(Function(c) BitConverter.GetBytes(CUShort(Fuente.GetMetricsTt(AscW(c))(0))).Reverse()).ToArray()
+        Return Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfContentByte.EscapeString(Glifos))
+    End Function
 
     ''' <summary>The cheque's amount in words (whole pesos).</summary>
     <Fact>

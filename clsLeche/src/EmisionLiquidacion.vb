@@ -80,8 +80,8 @@ Public Class EmisionLiquidacion
         cb.BeginText()
         cb.SetFontAndSize(_FontTimesN, 12)
         cb.SetColorFill(BaseColor.BLACK)
-        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, "Sr.(es): " + dspreliquidacion.Tables(0).Rows(0)("SALD_DESCRIPCION_DOCUMENTO").ToString + ".", 24, 678, 0)
-        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, "Rut: " + dspreliquidacion.Tables(0).Rows(0)("SALD_DESCRIPCION_DOCUMENTO").ToString, 24, 580, 0)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, "Sr.(es): " + dspreliquidacion.Tables(0).Rows(0)("PROD_RAZON_SOCIAL").ToString + ".", 24, 678, 0)
+        cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, "Rut: " + dspreliquidacion.Tables(0).Rows(0)("RUT").ToString, 24, 580, 0)
 
         cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, ": " + dspreliquidacion.Tables(0).Rows(0)("SALD_DESCRIPCION_DOCUMENTO").ToString, 100, 560, 0)
         cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, ": " & dspreliquidacion.Tables(0).Rows(0)("SALD_DESCRIPCION_DOCUMENTO"), 100, 550, 0)
