@@ -37,6 +37,24 @@ Public Class InicioTests
         Assert.NotEqual(DialogResult.OK, Acceso.DialogResult)
     End Sub
 
+    ''' <summary>When the systems cannot be listed (here a damaged image), the menu says why and
+    ''' closes instead of staying open and empty.</summary>
+    <Fact>
+    Public Sub MenuQueNoPuedeListarSistemasSeCierra()
+        Dim Menu As MenuPrincipal = MenuIngresado()
+        Dim Original As Object = Consulta("SELECT SIST_URL_IMAGEN FROM SISTEMA WHERE SIST_ID_SISTEMA = 'AlmeRio'").Rows(0)(0)
+        Dim Imagen As String = grl_DirImagenes & "danada.gif"
+        IO.File.WriteAllText(Imagen, "no es una imagen")
+        Consulta("UPDATE SISTEMA SET SIST_URL_IMAGEN = 'danada.gif' WHERE SIST_ID_SISTEMA = 'AlmeRio'")
+        Try
+            Assert.Single(Mensajes(Sub() Menu.Recargar.PerformClick()))
+            Assert.True(Menu.IsDisposed)
+        Finally
+            Consulta("UPDATE SISTEMA SET SIST_URL_IMAGEN = ? WHERE SIST_ID_SISTEMA = 'AlmeRio'", Original)
+            IO.File.Delete(Imagen)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MenuAbreCadaFormulario()
         Dim Menu As MenuPrincipal = MenuIngresado()

@@ -80,9 +80,13 @@ Public Class MenuPrincipal
                 Llenar_Grilla_Sistema()
             Else
                 MsgBox(_clsSistemas.msgError, MsgBoxStyle.Critical, "ERROR")
+                Cerrar = True
+                Close()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "ERROR")
+            Cerrar = True
+            Close()
         End Try
     End Sub
 
