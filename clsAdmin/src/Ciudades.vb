@@ -240,8 +240,8 @@ Public Class Ciudades
                 Catch ex As Exception
                     _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
                 Finally
-                    cmd.Dispose()
                     cnn.CerrarConexion(cmd.Connection)
+                    cmd.Dispose()
                 End Try
             Else
                 _Error = cnn.getError
@@ -288,8 +288,8 @@ Public Class Ciudades
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
         Finally
-            cmd.Dispose()
             cnn.CerrarConexion(cmd.Connection)
+            cmd.Dispose()
         End Try
     End Sub
 

@@ -275,8 +275,8 @@ Public Class Comunas
                     Catch e As Exception
                         Me._Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & e.Message
                     Finally
-                        oComando.Dispose()
                         clsC.CerrarConexion(oComando.Connection)
+                        oComando.Dispose()
                     End Try
                 Else
                     Me._Error = clsC.getError
@@ -323,8 +323,8 @@ Public Class Comunas
             Catch ex As Exception
                 Me._Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
             Finally
-                oComando.Dispose()
                 clsC.CerrarConexion(oComando.Connection)
+                oComando.Dispose()
             End Try
         End If
     End Sub

@@ -227,8 +227,8 @@ Public Class MantIndicador
 
                     Finally
 
-                        ComandosSQL.Dispose()
                         Str_Con.CerrarConexion(ComandosSQL.Connection)
+                        ComandosSQL.Dispose()
 
                     End Try
                 Else
@@ -285,8 +285,8 @@ Public Class MantIndicador
 
         Finally
 
-            ComandosSQL.Dispose()
             Str_Con.CerrarConexion(ComandosSQL.Connection)
+            ComandosSQL.Dispose()
 
         End Try
 

@@ -249,10 +249,10 @@ Public Class Paises
                     Catch ex As Exception
                         _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
                     Finally
-                        Comando.Dispose()
                         ' Runs in Finally, so the connection is closed whether the command
                         ' succeeded or threw.
                         Conecction.CerrarConexion(Comando.Connection)
+                        Comando.Dispose()
                     End Try
                 Else
                     _Error = Conecction.getError
@@ -289,8 +289,8 @@ Public Class Paises
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
         Finally
-            Comando.Dispose()
             Conecction.CerrarConexion(Comando.Connection)
+            Comando.Dispose()
         End Try
     End Sub
 

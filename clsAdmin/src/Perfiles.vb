@@ -255,8 +255,8 @@ Public Class Perfiles
                     Catch ex As Exception
                         _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
                     Finally
-                        Comando.Dispose()
                         Conecction.CerrarConexion(Comando.Connection)
+                        Comando.Dispose()
                     End Try
                 Else
                     _Error = Conecction.getError
@@ -296,8 +296,8 @@ Public Class Perfiles
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
         Finally
-            Comando.Dispose()
             Conecction.CerrarConexion(Comando.Connection)
+            Comando.Dispose()
         End Try
     End Sub
 

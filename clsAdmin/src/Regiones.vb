@@ -270,10 +270,10 @@ Public Class Regiones
                     Catch ex As Exception
                         _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
                     Finally
-                        cmd.Dispose()
                         ' Runs in Finally, so the connection is closed even when the procedure
                         ' throws.
                         cnx.CerrarConexion(cmd.Connection)
+                        cmd.Dispose()
                     End Try
 
                 Else
@@ -318,8 +318,8 @@ Public Class Regiones
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message
         Finally
-            cmd.Dispose()
             cnx.CerrarConexion(cmd.Connection)
+            cmd.Dispose()
         End Try
 
     End Sub
