@@ -77,9 +77,9 @@ Public Class GeografiaTests
         Assert.Empty(Salir(f.txtCodigo))
         Assert.Equal({"Qatarlandia", "321"}, {f.txtDescripcion.Text, f.txtCodAduana.Text})
         Assert.True(f.Eliminar.Enabled)
-        f.txtDescripcion.Text = "Qatar"
+        f.txtDescripcion.Text = "Qatar d'Oriente"
         Assert.Empty(Mensajes(Sub() f.Grabar.PerformClick()))
-        Assert.Equal(1, Cuenta("PAIS where PAIS_ID_PAIS = ? and PAIS_DESCRIPCION = ?", "QA", "Qatar"))
+        Assert.Equal(1, Cuenta("PAIS where PAIS_ID_PAIS = ? and PAIS_DESCRIPCION = ?", "QA", "Qatar d'Oriente"))
 
         f.txtCodigo.Text = "CL"
         Salir(f.txtCodigo)

@@ -229,8 +229,8 @@ Public Class Paises
                         Comando.CommandType = CommandType.StoredProcedure
                         Comando.CommandText = "admi_Actualiza_Pais"
 
-                        Comando.Parameters.Add("@Id_Codigo", OleDbType.VarChar, 2).Value = Replace(_IDPais, "'", "''")
-                        Comando.Parameters.Add("@Descripcion", OleDbType.VarChar, 35).Value = Replace(_Descripcion, "'", "''")
+                        Comando.Parameters.Add("@Id_Codigo", OleDbType.VarChar, 2).Value = _IDPais
+                        Comando.Parameters.Add("@Descripcion", OleDbType.VarChar, 35).Value = _Descripcion
                         Comando.Parameters.Add("@CodAduana", OleDbType.VarChar, 35).Value = _CodAduana
 
                         ' Region, Estado and Provincia are always sent as "N" from this class.
