@@ -455,6 +455,26 @@ Public Class GeografiaTests
                      Cuenta("CIUDAD where CIUD_ID_CIUDAD = ?", 65) + Cuenta("COMUNA where COMU_ID_COMUNA = ?", 65))
     End Sub
 
+    ''' <summary>A second Buscar on the same object reads its own row, also after a filler loaded the list.</summary>
+    <Fact>
+    Public Sub SegundaBusquedaLeeSuPropiaFila()
+        Dim c As New clsAdmin.Ciudades With {.strConexion = str_Conexion, .IDPais = "PE", .IDCiudad = 1}
+        c.Buscar()
+        c.IDCiudad = 2
+        c.Buscar()
+        Assert.Equal("Arequipa", c.Descripcion)
+        Dim r As New clsAdmin.Regiones With {.strConexion = str_Conexion}
+        r.Llenar_cboRegion(New System.Web.UI.WebControls.DropDownList)
+        r.IDRegion = 10
+        r.Buscar()
+        Assert.Equal("Región X", r.Descripcion)
+        Dim m As New clsAdmin.Comunas With {.strConexion = str_Conexion, .IDRegion = 13, .IDProvincia = 1, .IDComuna = 14}
+        m.Buscar()
+        m.IDComuna = 99
+        m.Buscar()
+        Assert.Equal({"False", ""}, {CStr(m.Existe), m.Descripcion})
+    End Sub
+
     ' --- fillers no form uses ---
 
     Private Shared Function Lista(ByVal d As System.Web.UI.WebControls.DropDownList) As String()
@@ -472,18 +492,25 @@ Public Class GeografiaTests
                     End Function
         Dim l = Llena(New clsAdmin.Paises, Sub(x, d) x.Llenar_cboPais(d))
         Assert.Equal("-- vacio --=0", l(0)) : Assert.Contains("Chile=CL", l)
-        l = Llena(New clsAdmin.Ciudades, Sub(x, d) x.Llenar_cboCiudad(d, "AR"))
+        ' The same object fills a second list: only that list's rows.
+        Dim Ciudad As New clsAdmin.Ciudades
+        l = Llena(Ciudad, Sub(x, d) x.Llenar_cboCiudad(d, "AR"))
         Assert.Equal("-- vacio --=0", l(0)) : Assert.Contains("Mendoza=2", l) : Assert.DoesNotContain("Lima=1", l)
-        l = Llena(New clsAdmin.Ciudades, Sub(x, d) x.Llenar_cboCiudadWeb(d, "PE", New DataSet, "T"))
+        l = Llena(Ciudad, Sub(x, d) x.Llenar_cboCiudadWeb(d, "PE", New DataSet, "T"))
         Assert.Equal("Todos=", l(0)) : Assert.Contains("Lima=1", l) : Assert.DoesNotContain("Mendoza=2", l)
         l = Llena(New clsAdmin.Ciudades, Sub(x, d) x.Llenar_cboCiudadPais(d))
         Assert.Equal("-- vacio --=0", l(0)) : Assert.Contains("Arequipa=PE002", l)
-        l = Llena(New clsAdmin.Regiones, Sub(x, d) x.Llenar_cboRegion(d))
-        Assert.Equal("-- vacio --=0", l(0)) : Assert.Contains("Región X=10", l)
+        Dim Region As New clsAdmin.Regiones
+        Llena(Region, Sub(x, d) x.Llenar_cboRegion(d))
+        l = Llena(Region, Sub(x, d) x.Llenar_cboRegion(d))
+        Assert.Equal("-- vacio --=0", l(0)) : Assert.Single(l, "Región X=10")
         l = Llena(New clsAdmin.Provincias, Sub(x, d) x.Llenar_cboProvincias(d, 13))
         Assert.Equal({"-- vacio --=0", "Cordillera=2", "Santiago=1"}, l)
-        l = Llena(New clsAdmin.Comunas, Sub(x, d) x.Llenar_cboComunas(d, 13, 1))
+        Dim Comuna As New clsAdmin.Comunas
+        l = Llena(Comuna, Sub(x, d) x.Llenar_cboComunas(d, 13, 1))
         Assert.Equal({"-- vacio --=0", "Las Condes=14", "Providencia=23", "Santiago=1"}, l)
+        l = Llena(Comuna, Sub(x, d) x.Llenar_cboComunas(d, 13, 2))
+        Assert.Equal({"-- vacio --=0", "Puente Alto=1"}, l)
         l = Llena(New clsAdmin.Comunas, Sub(x, d) x.Llenar_cboCONARA(d))
         Assert.Equal("-- vacio --=0", l(0)) : Assert.Contains("Purranque=100303", l)
     End Sub
@@ -529,8 +556,12 @@ Public Class GeografiaTests
         Assert.Equal("-- vacio --=", l(0)) : Assert.Contains("Puente Alto=10", l)
         cbo.DataSource = Nothing
         cbo.Items.Clear()
-        l = Llena(New clsAdmin.Comunas, Sub(x) x.Llenar_cboComunaWinForms(cbo, 13, 2))
+        Dim Comuna As New clsAdmin.Comunas
+        l = Llena(Comuna, Sub(x) x.Llenar_cboComunaWinForms(cbo, 13, 2))
         Assert.Equal({"Puente Alto|1"}, l)
+        ' Filled again, e.g. after the province changes: only the new province's comunas.
+        l = Llena(Comuna, Sub(x) x.Llenar_cboComunaWinForms(cbo, 13, 1))
+        Assert.Equal({"Las Condes|14", "Providencia|23", "Santiago|1"}, l)
         Forma.Close()
     End Sub
 End Class

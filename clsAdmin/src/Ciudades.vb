@@ -126,6 +126,7 @@ Public Class Ciudades
             ' When the country is Nothing, an empty string is sent instead of a null.
             dao.SelectCommand.Parameters.AddWithValue("@IdPais", If(_IDPais, ""))
             dao.SelectCommand.Parameters.AddWithValue("@IdCiudad", _IDCiudad)
+            dsDataset.Clear()
             dao.Fill(dsDataset)
             If dsDataset.Tables(0).Rows.Count > 0 Then
                 ' Only the first returned row is read.
@@ -165,6 +166,7 @@ Public Class Ciudades
             dao.SelectCommand.Parameters.AddWithValue("@Orden", If(_BOrden, ""))
             dao.SelectCommand.Parameters.AddWithValue("@Forma", If(_BForma, ""))
             dao.SelectCommand.Parameters.AddWithValue("@Buscar", If(_BBuscarTXT, ""))
+            dsDataset.Clear()
             dao.Fill(dsDataset)
             If dsDataset.Tables(0).Rows.Count > 0 Then
                 _Existe = True
@@ -356,7 +358,6 @@ Public Class Ciudades
             ' dropped first.
             cbo.DataSource = Nothing
             cbo.Items.Clear()
-            ' Without this Clear, the search would append its rows to those of earlier searches.
             dsDataset.Clear()
             Me.BuscarMasivo()
             _IDPais = Pais_Save

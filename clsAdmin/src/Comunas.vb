@@ -162,6 +162,7 @@ Public Class Comunas
                 clsC.Str_Conexion = Me._strConexion
                 Me._Conn = clsC.AbrirConexion
                 objDataAdapter1 = New OleDbDataAdapter("admi_Buscar_Comunas @IdRegion=" & Me._IDRegion & ", @IdProvincia=" & Me._IDProvincia & ", @idComuna=" & Me._IDComuna, Me._Conn)
+                dsDataSet.Clear()
                 objDataAdapter1.Fill(dsDataSet)
 
                 ' Only the first row is read. When nothing matches, the fields are reset so values
@@ -201,6 +202,7 @@ Public Class Comunas
             ' O'Higgins is sent as 'O''Higgins'. Passing @idComuna=0 asks for every comuna of the
             ' region and province.
             objDataAdapter1 = New OleDbDataAdapter("admi_Buscar_Comunas @IdRegion=" & Me._IDRegion & ", @idProvincia=" & Me._IDProvincia & ", @idComuna=0" & ", @Buscar='" & Replace(Me._BBuscarTXT, "'", "''") & "', @Orden='" & Replace(Me._BOrden, "'", "''") & "', @Forma='" & Replace(Me._BForma, "'", "''") & "'", Me._Conn)
+            dsDataSet.Clear()
             objDataAdapter1.Fill(dsDataSet)
             ' Existe only reports whether any row came back; the rows stay in dsDataSet.
             If dsDataSet.Tables.Item(0).Rows.Count > 0 Then
@@ -365,6 +367,7 @@ Public Class Comunas
                 Me._BBuscarTXT = ""
                 Me._IDRegion = Region
                 Me._IDProvincia = Provincia
+                cbo.Items.Clear()
                 BuscarMasivo()
                 If dsDataSet.Tables(0).Rows.Count > 0 Then
                     For i = 0 To dsDataSet.Tables(0).Rows.Count - 1

@@ -146,11 +146,11 @@ Public Class Regiones
 
             ' The command is sent as text, with the code placed directly in the call.
             AdaptadorSQL = New OleDb.OleDbDataAdapter("admi_Buscar_Regiones " & " @IdRegion=" & _IDRegion, _Conn)
+            dsDataSet.Clear()
             AdaptadorSQL.Fill(dsDataSet)
 
             If dsDataSet.Tables(0).Rows.Count > 0 Then
-                ' Reads the first row of Tables(0). If rows are left from an earlier fill, that
-                ' first row may not be the one just fetched.
+                ' Reads the first row of Tables(0), emptied above before the fill.
                 _Descripcion = dsDataSet.Tables(0).Rows(0).Item("REGI_DESCRIPCION")
                 _Nombre = dsDataSet.Tables(0).Rows(0).Item("REGI_NOMBRE")
                 _Capital = dsDataSet.Tables(0).Rows(0).Item("REGI_CAPITAL")
@@ -191,6 +191,7 @@ Public Class Regiones
             AdaptadorSQL.SelectCommand.Parameters.AddWithValue("@Buscar", If(_BBuscarTXT, ""))
             AdaptadorSQL.SelectCommand.Parameters.AddWithValue("@Nombre", If(_Nombre, ""))
             AdaptadorSQL.SelectCommand.Parameters.AddWithValue("@Capital", If(_Capital, ""))
+            dsDataSet.Clear()
             AdaptadorSQL.Fill(dsDataSet)
 
             If dsDataSet.Tables(0).Rows.Count > 0 Then
