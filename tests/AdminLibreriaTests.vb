@@ -190,6 +190,7 @@ Public Class AdminLibreriaTests
             cbo = New ComboBox
             S = New Sucursal With {.strConexion = Conexion, .IDEmpresa = "76123456-0"}
             llenar(cbo)
+            Cerrada(S)
             Assert.Equal({"SUCU_DESCRIPCION", "SUCU_ID_SUCURSAL"}, {cbo.DisplayMember, cbo.ValueMember})
             Assert.Equal("Casa Matriz", CStr(CType(cbo.DataSource, DataTable).Rows(0)("SUCU_DESCRIPCION")))
         Next
@@ -197,6 +198,7 @@ Public Class AdminLibreriaTests
         S = New Sucursal With {.strConexion = Conexion, .IDEmpresa = "76123456-0"}
         S.Llenar_cboSucursalIDWForms(col, ds, True)
         Assert.Null(S.msgError)
+        Cerrada(S)
         Assert.Equal(ds.Tables(0), col.DataSource)
         Assert.Equal("-- vacio --", ds.Tables(0).Rows(0)("SUCU_DESCRIPCION"))
         Assert.Equal(1, CInt(ds.Tables(0).Rows(1)("SUCU_ID_SUCURSAL")))

@@ -135,6 +135,12 @@ Public Module Ayudas
         Return Forma
     End Function
 
+    ''' <summary>The connection that obj (or the object in its private field Campo) opened last is closed again.</summary>
+    Public Sub Cerrada(ByVal obj As Object, Optional ByVal Campo As String = "")
+        If Campo <> "" Then obj = obj.GetType().GetField(Campo, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
+        Assert.Equal(ConnectionState.Closed, CType(obj.GetType().GetField("_Conn", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj), Common.DbConnection).State)
+    End Sub
+
     ''' <summary>Reads the test database: sql with ? markers, filled in order by valores.</summary>
     Public Function Consulta(ByVal sql As String, ByVal ParamArray valores() As Object) As DataTable
         Dim cnx As New Conection.Conexion With {.Str_Conexion = Conexion()}

@@ -525,6 +525,7 @@ Public Class GeografiaTests
                         x.strConexion = str_Conexion
                         llenar(x)
                         Assert.Equal("", If(x.msgError, ""))
+                        Cerrada(x)
                         Return Enumerable.Range(0, cbo.Items.Count).Select(Function(i) cbo.GetItemText(cbo.Items(i)).Replace(Space(200), "") &
                             If(cbo.DataSource Is Nothing, "", "=" & Convert.ToString(CType(cbo.Items(i), DataRowView)(cbo.ValueMember)))).ToArray()
                     End Function

@@ -146,6 +146,9 @@ Public Class LecheMaestrosTests
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-CL")
         Try
             Dim Forma As AlmeRio.Productores = Abrir("Productores")
+            For Each Campo As String In {"_clsCiudad", "_clsComuna", "_ClsBancos"}
+                Cerrada(Forma, Campo)
+            Next
             Forma.txtCodigo.Text = "110097"
             Assert.Empty(Salir(Forma.txtCodigo))
             Forma.txtRut.Text = "11111111-1"

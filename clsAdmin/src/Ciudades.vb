@@ -400,6 +400,7 @@ Public Class Ciudades
             ' change the query.
             _IDPais = Pais_Save
             dao.Fill(ds)
+            cnn.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "CIUD_DESCRIPCION"
@@ -454,6 +455,7 @@ Public Class Ciudades
             dao.SelectCommand.Parameters.AddWithValue("@Orden", If(_BOrden, ""))
             dao.SelectCommand.Parameters.AddWithValue("@Forma", If(_BForma, ""))
             dao.Fill(ds)
+            cnn.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "CIUD_DESCRIPCION"
@@ -485,6 +487,7 @@ Public Class Ciudades
             dao.SelectCommand.Parameters.AddWithValue("@Orden", If(_BOrden, ""))
             dao.SelectCommand.Parameters.AddWithValue("@Forma", If(_BForma, ""))
             dao.Fill(ds)
+            cnn.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "CIUD_DESCRIPCION"

@@ -460,6 +460,7 @@ Public Class Comunas
             Me._IDRegion = CInt(Region)
             Me._IDProvincia = CInt(Provincia)
             objDataAdapter1.Fill(ds)
+            c1.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "comu_descripcion"

@@ -379,6 +379,7 @@ Public Class Paises
 
             daDataAdapter = New OleDbDataAdapter("admi_Buscar_Paises  @IdPais='', @Orden='" & _BOrden & "', @Forma='" & _BForma & "', @Buscar='" & _BBuscarTXT & "'", _Conn)
             daDataAdapter.Fill(ds)
+            cConecction.CerrarConexion(_Conn)
 
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)

@@ -437,6 +437,7 @@ Public Class Regiones
             AdaptadorSQL.SelectCommand.Parameters.AddWithValue("@Nombre", If(_Nombre, ""))
             AdaptadorSQL.SelectCommand.Parameters.AddWithValue("@Capital", If(_Capital, ""))
             AdaptadorSQL.Fill(ds)
+            oCnx.CerrarConexion(_Conn)
 
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)

@@ -210,6 +210,7 @@ Public Class Sucursal
             da.SelectCommand.Parameters.AddWithValue("@Forma", If(_BForma, ""))
             da.SelectCommand.Parameters.AddWithValue("@Buscar", If(_BBuscarTXT, ""))
             da.Fill(ds)
+            cnn.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "SUCU_DESCRIPCION"
@@ -243,6 +244,7 @@ Public Class Sucursal
             da.SelectCommand.Parameters.AddWithValue("@Forma", If(_BForma, ""))
             da.SelectCommand.Parameters.AddWithValue("@Buscar", If(_BBuscarTXT, ""))
             da.Fill(ds)
+            cnn.CerrarConexion(_Conn)
             If ds.Tables(0).Rows.Count > 0 Then
                 cbo.DataSource = ds.Tables(0)
                 cbo.DisplayMember = "SUCU_DESCRIPCION"

@@ -208,6 +208,7 @@ Public Class Bancos
             da.SelectCommand.Parameters.AddWithValue("@Buscar", If(_BBuscarTXT, ""))
             da.SelectCommand.Parameters.AddWithValue("@Vigencia", If(_BVigencia, ""))
             da.Fill(ds)
+            Cnn.CerrarConexion(_Conn)
             ' The empty choice goes last with ID 0.
             If AgregaVacio = True Then
                 Dim row As DataRow = ds.Tables(0).NewRow()
