@@ -434,6 +434,16 @@ Public Class GeografiaTests
     End Sub
 
     <Fact>
+    Public Sub EliminarSinConexionLoDice()
+        For Each x As Object In {New clsAdmin.Paises With {.IDPais = "CL"}, New clsAdmin.Regiones With {.IDRegion = 10}, New clsAdmin.Provincias With {.IDRegion = 10, .IDProvincia = 3},
+                                 New clsAdmin.Ciudades With {.IDPais = "CL", .IDCiudad = 1}, New clsAdmin.Comunas With {.IDRegion = 10, .IDProvincia = 3, .IDComuna = 1}, New clsAdmin.Perfiles With {.IDPerfil = 1}}
+            x.strConexion = "Provider=Ninguno"
+            x.Eliminar()
+            Assert.Contains("Ninguno", x.msgError)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub EliminarTrasUnGrabarRechazadoElimina()
         ' The form keeps its class object: a save refused for a missing field, then Eliminar.
         Dim Rechaza = Function(x As Object) As String

@@ -286,6 +286,8 @@ Public Class Ciudades
                 If cmd.Parameters("@STR_ERROR").Value <> "OK" Then
                     _Error = cmd.Parameters("@STR_ERROR").Value
                 End If
+            Else
+                _Error = cnn.getError
             End If
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message

@@ -320,6 +320,8 @@ Public Class Comunas
                     If oComando.Parameters.Item("@STR_ERROR").Value <> "OK" Then
                         Me._Error = CStr(oComando.Parameters.Item("@STR_ERROR").Value)
                     End If
+                Else
+                    Me._Error = clsC.getError
                 End If
 
             Catch ex As Exception

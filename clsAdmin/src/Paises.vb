@@ -285,6 +285,8 @@ Public Class Paises
                 If Comando.Parameters("@STR_ERROR").Value <> "OK" Then
                     _Error = CType(Comando.Parameters("@STR_ERROR").Value, String)
                 End If
+            Else
+                _Error = Conecction.getError
             End If
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message

@@ -290,6 +290,8 @@ Public Class Provincias
                 If cmd.Parameters("@STR_ERROR").Value <> "OK" Then
                     _Error = cmd.Parameters("@STR_ERROR").Value
                 End If
+            Else
+                _Error = dc.getError
             End If
         Catch ex As Exception
             _Error = "Existen problemas al actualizar BD. Contáctese con el Administrador del Sistema." & vbCrLf & ex.Message()

@@ -314,6 +314,8 @@ Public Class Regiones
                 If cmd.Parameters("@STR_ERROR").Value <> "OK" Then
                     _Error = cmd.Parameters("@STR_ERROR").Value
                 End If
+            Else
+                _Error = cnx.getError
             End If
 
         Catch ex As Exception
