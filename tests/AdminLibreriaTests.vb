@@ -235,6 +235,9 @@ Public Class AdminLibreriaTests
         Dim S As New Sucursal With {.strConexion = Conexion}
         S.Llenar_cboSucursal(cbo, "76123456-0")
         Assert.Equal({"0=-- vacio --", "1=Casa Matriz"}, Items(cbo))
+        cbo = New DropDownList
+        S.Llenar_cboSucursal(cbo, "76123456-0")
+        Assert.Equal({"0=-- vacio --", "1=Casa Matriz"}, Items(cbo))
         ' The same object fills the next list: each filler lists the rows once.
         cbo = New DropDownList
         S.Llenar_cboWeb(cbo, "admin", "76123456-0", False)

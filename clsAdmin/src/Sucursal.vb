@@ -130,6 +130,7 @@ Public Class Sucursal
             _BForma = "A"
             _BBuscarTXT = ""
             Me._IDEmpresa = Empresa
+            dsSucursal.Clear()
             Me.BuscarMasivo()
             cbo.DataSource = dsSucursal.Tables(0)
             cbo.DataTextField = "SUCU_DESCRIPCION"
