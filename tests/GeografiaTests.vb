@@ -551,8 +551,11 @@ Public Class GeografiaTests
         Assert.Equal("-- vacio --=", l(0)) : Assert.Contains("Lima=PE001", l)
         l = Llena(New clsAdmin.Ciudades, Sub(x) x.Llenar_cboCiudadWForms(cbo, New DataSet, True))
         Assert.Equal("-- vacio --=", l(0)) : Assert.Contains("Lima=9", l)
-        l = Llena(New clsAdmin.Regiones, Sub(x) x.Llenar_cboRegionWForms(cbo))
-        Assert.Contains("Región X=10", l)
+        ' A region read first does not narrow the list.
+        Dim Region As New clsAdmin.Regiones With {.strConexion = str_Conexion, .IDRegion = 10}
+        Region.Buscar()
+        l = Llena(Region, Sub(x) x.Llenar_cboRegionWForms(cbo))
+        Assert.Contains("Región X=10", l) : Assert.Contains("Región Metropolitana=13", l)
         l = Llena(New clsAdmin.Provincias, Sub(x) x.Llenar_cboProvinciaWForms(cbo, 13))
         Assert.Equal({"Cordillera=2", "Santiago=1"}, l)
         l = Llena(New clsAdmin.Provincias, Sub(x) x.Llenar_cboProvinciaWForms(cbo, 13, New DataSet))

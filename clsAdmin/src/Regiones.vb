@@ -358,11 +358,11 @@ Public Class Regiones
 
         Try
 
-            ' Nombre and Capital are not reset here, so any values still set keep filtering the
-            ' list.
             _BOrden = "A"
             _BForma = "A"
             _BBuscarTXT = ""
+            _Nombre = ""
+            _Capital = ""
 
             cbo.Items.Clear()
             ' Clearing first keeps rows from an earlier search from being listed twice.
@@ -390,6 +390,8 @@ Public Class Regiones
             _BOrden = "A"
             _BForma = "A"
             _BBuscarTXT = ""
+            _Nombre = ""
+            _Capital = ""
 
             ' A bound ComboBox's Items cannot be changed, so the binding is removed before
             ' Items.Clear.
@@ -421,6 +423,8 @@ Public Class Regiones
             _BOrden = "A"
             _BForma = "A"
             _BBuscarTXT = ""
+            _Nombre = ""
+            _Capital = ""
 
             cbo.DataSource = Nothing
             cbo.Items.Clear()
